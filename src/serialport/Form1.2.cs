@@ -1,4 +1,3 @@
-using ADOControl;
 using CCWin;
 using CCWin.SkinControl;
 using CCWin.SkinClass;

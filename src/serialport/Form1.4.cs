@@ -1,6 +1,4 @@
 using CCWin.SkinControl;
-using CCWin.Win32;
-using CCWin.Win32.Const;
 using serialport.Properties;
 using System;
 using System.Data.SqlClient;

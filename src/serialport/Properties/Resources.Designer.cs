@@ -1,4 +1,4 @@
-namespace SerialPort.Properties {
+namespace serialport.Properties {
     /// <summary>
     ///   A strongly-typed resource class, for looking up localized strings, etc.
     /// </summary>

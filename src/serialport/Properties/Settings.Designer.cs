@@ -1,4 +1,4 @@
-namespace SerialPort.Properties {
+namespace serialport.Properties {
     
     
     [global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
