@@ -1,0 +1,154 @@
+Imports System.Linq
+Imports System.Reflection
+Imports SerialPort
+
+''' <summary>
+''' The RS232 terminal frmMain, shown on the login program's UI thread beside its forms, through the
+''' serial stand-in. Each test gets a terminal of its own, and closing it closes its port.
+''' </summary>
+Public Class TerminalTests
+    Implements IDisposable
+
+    Private ReadOnly terminal As frmMain = OnUi(Function()
+                                                    Dim shown As New frmMain()
+                                                    shown.Show()
+                                                    Return shown
+                                                End Function)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        OnUi(Sub() terminal.Close())
+    End Sub
+
+    ''' <summary>
+    ''' Clicks without waiting, answers the modal message box or file dialog that the click shows,
+    ''' on the UI thread, waits until the click is done and gives the box's caption.
+    ''' </summary>
+    Private Shared Function Answer(click As Action, reply As Action(Of Form)) As String
+        Dim clicking = Application.OpenForms(0).BeginInvoke(click)
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = OnUi(Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Modal))
+                    Return box IsNot Nothing
+                End Function)
+        Dim caption = OnUi(Function() box.Text)
+        OnUi(Sub() reply(box))
+        Application.OpenForms(0).EndInvoke(clicking)
+        ' Left to its finalizer, the box would detach from its owner on the finalizer thread and
+        ' make Mono's drawing fail.
+        OnUi(Sub() box.Dispose())
+        Return caption
+    End Function
+
+    ''' <summary>Types the path into a file dialog's file name box and accepts it.</summary>
+    Private Shared Sub ChooseFile(dialog As Form, path As String)
+        dialog.Controls.OfType(Of ComboBox)().Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+        dialog.AcceptButton.PerformClick()
+    End Sub
+
+    Private Sub Send(mode As RadioButton, text As String)
+        mode.Checked = True
+        terminal.txtSend.Text = text
+        terminal.btnSend.PerformClick()
+    End Sub
+
+    ''' <summary>Sets the baud rate, parity, data bits, stop bits and the Tx and Rx delays.</summary>
+    Private Sub Choose(ParamArray values As String())
+        OnUi(Sub()
+                 Dim boxes As Control() = {terminal.cboBaudrate, terminal.cboParity, terminal.cboFormat, terminal.cboStopbit, terminal.txtDelayTX, terminal.txtDelayRX}
+                 For i = 0 To values.Length - 1
+                     boxes(i).Text = values(i)
+                 Next
+             End Sub)
+    End Sub
+
+    Private Function Settings() As String
+        Return OnUi(Function() String.Join(" ", terminal.cboPort.Text, terminal.cboBaudrate.Text, terminal.cboParity.Text,
+                                             terminal.cboFormat.Text, terminal.cboStopbit.Text, terminal.txtDelayTX.Text, terminal.txtDelayRX.Text))
+    End Function
+
+    ''' <summary>
+    ''' {True} while the settings, Load, Save and Connect can be used and Disconnect and the send box
+    ''' can't, {False} for the other way round.
+    ''' </summary>
+    Private Function Unlocked() As Boolean()
+        Return OnUi(Function() terminal.GroupBox3.Controls.OfType(Of ComboBox)().Select(Function(c) c.Enabled).Concat({
+            terminal.txtDelayTX.Enabled, terminal.txtDelayRX.Enabled, terminal.LoadSettingsToolStripMenuItem.Enabled,
+            terminal.SaveSettingsToolStripMenuItem.Enabled, terminal.ConnectToolStripMenuItem.Enabled,
+            Not terminal.DisconnectToolStripMenuItem.Enabled, Not terminal.txtSend.Enabled}).Distinct().ToArray())
+    End Function
+
+    <Fact>
+    Public Sub ConnectWithTheListsValuesOpensThePortAndLocksTheSettings()
+        OnUi(Sub() terminal.ConnectToolStripMenuItem.PerformClick())
+        Dim port = terminal.SerialPort1
+        Assert.Equal("True /dev/ttyS0 19200 None 8 One 20", OnUi(Function() String.Join(" ", port.IsOpen, port.PortName, port.BaudRate,
+            port.Parity, port.DataBits, port.StopBits, port.ReadTimeout)))
+        Assert.Equal("   Status: CONNECTED", OnUi(Function() terminal.lblStatus.Text))
+        Assert.Equal("RS232 Setting: /dev/ttyS0,19200,None,8,1", OnUi(Function() terminal.lblSetting.Text))
+        Assert.Equal({False}, Unlocked())
+    End Sub
+
+    <Fact>
+    Public Sub EachSendModeSendsItsBytesAndByteModeRefusesALetterAndANumberOver255()
+        OnUi(Sub() terminal.ConnectToolStripMenuItem.PerformClick())
+        Device.Clear()
+        OnUi(Sub() Send(terminal.RadioButton1, "Hi"))
+        For Each refused In {"A", "300"}
+            Assert.Equal("Info", Answer(Sub() Send(terminal.RadioButton2, refused), Sub(box) box.Close()))
+            Assert.Equal("", OnUi(Function() terminal.txtSend.Text))
+        Next
+        OnUi(Sub()
+                 Send(terminal.RadioButton2, "65")
+                 Send(terminal.RadioButton3, "B")
+                 Send(terminal.RadioButton4, "67")
+             End Sub)
+        Assert.Equal("48 69 0D 0A 41 42 43", Device.Receive(7))
+    End Sub
+
+    <Fact>
+    Public Sub BytesFromTheDeviceAppearInTheDisplay()
+        OnUi(Sub() terminal.ConnectToolStripMenuItem.PerformClick())
+        Device.Send(New Byte() {&H4F, &H4B, 13, 10})
+        WaitFor(Function() OnUi(Function() terminal.SerialPort1.BytesToRead) = 4)
+        ' Mono never raises SerialPort.DataReceived, so the test calls its handler as the port's
+        ' event thread would.
+        GetType(frmMain).GetMethod("DataReceived", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(terminal, {terminal.SerialPort1, Nothing})
+        Assert.Contains("OK", OnUi(Function() terminal.rtbDisplay.Text))
+        Assert.True(OnUi(Function() terminal.ClearBufferToolStripMenuItem.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub SaveSettingsThenLoadSettingsGivesTheSameSevenValuesBack()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+        Try
+            Choose("9600", "Even", "7", "2", "50", "20")
+            Answer(Sub() terminal.SaveSettingsToolStripMenuItem.PerformClick(), Sub(dialog) ChooseFile(dialog, file))
+            Choose("115200", "Odd", "5", "1", "1", "2")
+            Answer(Sub() terminal.LoadSettingsToolStripMenuItem.PerformClick(), Sub(dialog) ChooseFile(dialog, file))
+            Assert.Equal("/dev/ttyS0 9600 Even 7 2 50 20", Settings())
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DisconnectClosesThePortAndUnlocksTheSettings()
+        OnUi(Sub()
+                 terminal.ConnectToolStripMenuItem.PerformClick()
+                 terminal.DisconnectToolStripMenuItem.PerformClick()
+             End Sub)
+        Assert.False(OnUi(Function() terminal.SerialPort1.IsOpen))
+        Assert.Equal("   Status: Disconnected", OnUi(Function() terminal.lblStatus.Text))
+        Assert.Equal({True}, Unlocked())
+    End Sub
+
+    <Fact>
+    Public Sub ClearBufferEmptiesTheDisplayAndDisablesItself()
+        OnUi(Sub()
+                 terminal.rtbDisplay.AppendText("received" & vbCrLf)
+                 terminal.ClearBufferToolStripMenuItem.PerformClick()
+             End Sub)
+        Assert.Equal("", OnUi(Function() terminal.rtbDisplay.Text))
+        Assert.False(OnUi(Function() terminal.ClearBufferToolStripMenuItem.Enabled))
+    End Sub
+End Class
