@@ -11,6 +11,11 @@ Partial Public Class Form3
     Friend WithEvents Button32 As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
 
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Form1.Show()
+        Me.Hide()
+    End Sub
+
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"

@@ -52,8 +52,6 @@ Partial Public Class Form3
         ' port always ends with this message.
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接已经处于正常状态!"
-            ' Only the Black state is switched here. The other branch resets Button22 and hides
-            ' Button24 but leaves Button21's colour as it is.
             If Button21.ForeColor = Color.Black Then
                 Button21.ForeColor = Color.Red
                 TextBox2.Text = ""
@@ -65,9 +63,48 @@ Partial Public Class Form3
                 Button24.Visible = True 'DC输入
                 Button23.Visible = False
             Else
-                Button22.ForeColor = Color.Black
-                Button22.Text = "交流AC输入"
+                Button21.ForeColor = Color.Black
+                Button21.Text = "交流AC输入"
                 Button24.Visible = False
+            End If
+        Else
+            MsgBox("请先正常控制按钮，连接控制")
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The DC twin of Button21_Click: Button22 turning Red with the label 直流待设 is what the
+    ''' keypad checks before it types into TextBox1, and Button23 confirms.
+    ''' </summary>
+    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
+
+        If SerialPort1.IsOpen Then
+            StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
+        Else
+            SerialPort1.Open()
+            If SerialPort1.IsOpen Then
+                StatusBar1.Text = "当前设备连接成功!"
+            Else
+                StatusBar1.Text = "当前设备连接失败!"
+            End If
+        End If
+        If SerialPort1.IsOpen Then
+            StatusBar1.Text = "当前设备连接已经处于正常状态!"
+            If Button22.ForeColor = Color.Black Then
+                Button22.ForeColor = Color.Red
+                TextBox1.Text = ""
+                Button22.Text = "直流待设"
+                Button10.Enabled = True
+
+                Button21.ForeColor = Color.Black
+                Button21.Text = "交流AC输入"
+                Button23.Visible = True 'DC输入
+                Button24.Visible = False
+            Else
+                Button22.ForeColor = Color.Black
+                Button22.Text = "直流DC输入"
+                Button23.Visible = False
             End If
         Else
             MsgBox("请先正常控制按钮，连接控制")
