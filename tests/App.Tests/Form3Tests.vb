@@ -28,19 +28,6 @@ Public Class TeacherPowerTests
         Assert.Equal(String.Join(" ", codes.Select(Function(code) "FB " & code & " FC")), Device.Receive(codes.Length * 3))
     End Sub
 
-    ''' <summary>
-    ''' Clicks a button whose handler pops a message box, presses the box's OK, and disposes the box,
-    ''' which Mono leaves among its owner's forms to fail when the runner ends.
-    ''' </summary>
-    Private Shared Sub ClickAndCloseMessageBox(button As Button)
-        OnUi(Sub() button.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick)))
-        WaitFor(Function() OnUi(Function() Application.OpenForms.OfType(Of Form)().Any(Function(f) f.Modal)))
-        Dim box = OnUi(Function() Application.OpenForms.OfType(Of Form)().First(Function(f) f.Modal))
-        OnUi(Sub() box.Controls.OfType(Of Button)().Single().PerformClick())
-        WaitFor(Function() OnUi(Function() Not box.Visible))
-        OnUi(Sub() box.Dispose())
-    End Sub
-
     <Fact>
     Public Sub AcEntryTypesIntoTextBox2AndAcConfirmSendsTheBitFramesOfTheVoltsThenTheGroupsOn()
         Dim screen = TeacherScreen()
@@ -138,12 +125,12 @@ Public Class TeacherPowerTests
         Click(screen.Button4)
         AssertSent("01", "0E")
         Assert.Equal("直流高压240V/ON", OnUi(Function() screen.Button4.Text))
-        ClickAndCloseMessageBox(screen.Button5)
+        Answer(Sub() screen.Button5.PerformClick(), Sub(box) box.Close())
         Assert.Equal(Color.Black, OnUi(Function() screen.Button5.ForeColor))
         Click(screen.Button4, screen.Button5)
         AssertSent("00", "00", "0F")
         Assert.Equal("直流高压300V/ON", OnUi(Function() screen.Button5.Text))
-        ClickAndCloseMessageBox(screen.Button4)
+        Answer(Sub() screen.Button4.PerformClick(), Sub(box) box.Close())
         Assert.Equal("直流高压240V/OFF", OnUi(Function() screen.Button4.Text))
         Click(screen.Button5)
         AssertSent("01")

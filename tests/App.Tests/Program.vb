@@ -45,6 +45,26 @@ Public Module Program
         End While
     End Sub
 
+    ''' <summary>
+    ''' Clicks without waiting, answers the modal message box or file dialog that the click shows,
+    ''' on the UI thread, waits until the click is done and gives the box's caption.
+    ''' </summary>
+    Public Function Answer(click As Action, reply As Action(Of Form)) As String
+        Dim clicking = Application.OpenForms(0).BeginInvoke(click)
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = OnUi(Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Modal))
+                    Return box IsNot Nothing
+                End Function)
+        Dim caption = OnUi(Function() box.Text)
+        OnUi(Sub() reply(box))
+        Application.OpenForms(0).EndInvoke(clicking)
+        ' Left to its finalizer, the box would detach from its owner on the finalizer thread and
+        ' make Mono's drawing fail.
+        OnUi(Sub() box.Dispose())
+        Return caption
+    End Function
+
     ''' <summary>Logs in through Form2 if that hasn't happened yet, and gives the shown Form1.</summary>
     Public Function MainScreen() As SerialPort.Form1
         Dim login = Find(Of SerialPort.Form2)()
