@@ -1,5 +1,4 @@
 using CCWin.SkinControl;
-using NPOI.HPSF;
 using System;
 using System.Configuration;
 using System.IO;
@@ -15,7 +14,7 @@ namespace serialport
     {
         private void button15_Click_1(object sender, EventArgs e)
         {
-            if (btnOpenCom.Text == "&O打开端口")
+            if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
@@ -31,7 +30,7 @@ namespace serialport
 
         private void button4_Click_1(object sender, EventArgs e)
         {
-            if (btnOpenCom.Text == "&O打开端口")
+            if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
                 return;

@@ -1,0 +1,74 @@
+using System.Windows.Forms;
+using Xunit;
+using static serialport.Tests.MeterTool;
+
+namespace serialport.Tests
+{
+    public class PortTests
+    {
+        [Fact]
+        public void PortButtonOpensTheListedPortAndClosesIt()
+        {
+            Port(false);
+
+            Click("btnOpenCom");
+            Assert.True(OnUi(() => MainForm.comport.IsOpen));
+            Assert.Equal("/dev/ttyS0", OnUi(() => MainForm.comport.PortName));
+            Assert.Equal("关闭端口", OnUi(() => Get<Button>("btnOpenCom").Text));
+            Assert.True(OnUi(() => Get<Button>("btnSend").Enabled));
+            Assert.False(OnUi(() => Get<ComboBox>("cmbPortName").Enabled));
+
+            Click("btnOpenCom");
+            Assert.False(OnUi(() => MainForm.comport.IsOpen));
+            Assert.Equal("打开端口", OnUi(() => Get<Button>("btnOpenCom").Text));
+            Assert.False(OnUi(() => Get<Button>("btnSend").Enabled));
+        }
+
+        [Fact]
+        public void SendWritesTheBoxAsHexOrAsTextWithoutItsSpaces()
+        {
+            Meter("");
+            OnUi(() =>
+            {
+                Get<CheckBox>("chkSendHex").Checked = true;
+                MainForm.txtSend.Text = "68 10\r\n16";
+            });
+            Click("btnSend");
+            Device.Expect("68 10 16");
+            Assert.Contains("发送：681016", LogText);
+
+            OnUi(() =>
+            {
+                Get<CheckBox>("chkSendHex").Checked = false;
+                MainForm.txtSend.Text = "AT OK";
+            });
+            Click("btnSend");
+            Device.Expect("41 54 4F 4B");
+        }
+
+        [Fact]
+        public void DataReplyFromTheDeviceIsDecodedIntoTheLogAndFillsTheAddress()
+        {
+            Meter("");
+
+            Device.Send("68 10 00 00 12 34 56 78 90 81 0A 90 1F 00 00 01 23 45 00 00 64 23 16");
+
+            WaitFor(() => LogText.Contains("红外数据应答帧：表地址：101234567890"));
+            Assert.Contains("接收：68 10 00 00 12 34 56 78 90 81 0A 90 1F 00 00 01 23 45 00 00 64 23 16", LogText);
+            Assert.Contains("表数据：123.45", LogText);
+            Assert.Equal("101234567890", OnUi(() => Get<TextBox>("CollectAddr").Text));
+        }
+
+        [Fact]
+        public void CommandsRefuseAClosedPort()
+        {
+            Meter("12345");
+            Port(false);
+
+            // 软件版本号读取 and 上传次数重置 test the caption the port button has while closed.
+            Assert.Equal("请先打开串口！", ClickAndAnswer("button15"));
+            Assert.Equal("请先打开串口！", ClickAndAnswer("button4"));
+            Assert.False(OnUi(() => MainForm.comport.IsOpen));
+        }
+    }
+}
