@@ -573,9 +573,9 @@ namespace serialport
             SetCollectorTime setcollectorTime = new SetCollectorTime();
             setcollectorTime.StartPosition = FormStartPosition.CenterParent;
             setcollectorTime.ShowDialog();
-            if (!String.IsNullOrEmpty(setcollectorTime.strSetCollectorBase))
+            if (!String.IsNullOrEmpty(setcollectorTime.strCollectorAddr))
             {
-                string str = setcollectorTime.strSetCollectorBase;
+                string str = setcollectorTime.strCollectorAddr;
                 str = txt_code.Text.ToString() + str;
                 byte[] buffer = TypeConvert.HexStringToByte(str);
                 comport.Write(buffer, 0, buffer.Length);

@@ -1,7 +1,7 @@
 using System.Drawing;
 namespace serialport
 {
-    partial class SetTime
+    partial class SetCollectorTime
     {
         private System.ComponentModel.IContainer components = null;
         protected override void Dispose(bool disposing)
@@ -19,6 +19,7 @@ namespace serialport
             this.label1 = new System.Windows.Forms.Label();
             this.checkBox2 = new System.Windows.Forms.CheckBox();
             this.skinButton1 = new CCWin.SkinControl.SkinButton();
+            this.button2 = new System.Windows.Forms.Button();
             this.SuspendLayout();
             this.textBox1.Location = new System.Drawing.Point(99, 51);
             this.textBox1.Mask = "99年99月99日99时99分99秒";
@@ -53,10 +54,15 @@ namespace serialport
             this.skinButton1.Text = "确定";
             this.skinButton1.UseVisualStyleBackColor = false;
             this.skinButton1.Click += new System.EventHandler(this.button1_Click);
+            this.button2.Location = new System.Drawing.Point(214, 112);
+            this.button2.Name = "button2";
+            this.button2.Text = "取消";
+            this.button2.Click += new System.EventHandler(this.button2_Click);
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 12F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
             this.ClientSize = new System.Drawing.Size(314, 156);
             this.Controls.Add(this.skinButton1);
+            this.Controls.Add(this.button2);
             this.Controls.Add(this.checkBox2);
             this.Controls.Add(this.label1);
             this.Controls.Add(this.textBox1);
@@ -70,5 +76,6 @@ namespace serialport
         private System.Windows.Forms.Label label1;
         private System.Windows.Forms.CheckBox checkBox2;
         private CCWin.SkinControl.SkinButton skinButton1;
+        private System.Windows.Forms.Button button2;
     }
 }

@@ -3,14 +3,14 @@ using System.Windows.Forms;
 
 namespace serialport
 {
-    public partial class SetTime : CCWin.Skin_Mac
+    public partial class SetCollectorTime : CCWin.Skin_Mac
     {
         /// <summary>
         /// This holds the finished frame as hex text for the caller to send. It stays null if the
         /// dialog closes without a successful confirm.
         /// </summary>
         public string strCollectorAddr;
-        public SetTime()
+        public SetCollectorTime()
         {
             InitializeComponent();
         }

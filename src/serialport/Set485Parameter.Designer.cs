@@ -1,0 +1,103 @@
+namespace serialport
+{
+    partial class Set485Parameter
+    {
+        private void InitializeComponent()
+        {
+            this.label1 = new System.Windows.Forms.Label();
+            this.cmbBaudRate = new System.Windows.Forms.ComboBox();
+            this.label2 = new System.Windows.Forms.Label();
+            this.cmbParity = new System.Windows.Forms.ComboBox();
+            this.label3 = new System.Windows.Forms.Label();
+            this.txtRepeat = new System.Windows.Forms.TextBox();
+            this.label4 = new System.Windows.Forms.Label();
+            this.txtWait = new System.Windows.Forms.TextBox();
+            this.label5 = new System.Windows.Forms.Label();
+            this.txtExpectLength = new System.Windows.Forms.TextBox();
+            this.label6 = new System.Windows.Forms.Label();
+            this.txtFrame = new System.Windows.Forms.TextBox();
+            this.btnOK = new System.Windows.Forms.Button();
+            this.btnCancel = new System.Windows.Forms.Button();
+            this.SuspendLayout();
+            this.label1.AutoSize = true;
+            this.label1.Location = new System.Drawing.Point(20, 23);
+            this.label1.Text = "波特率：";
+            this.cmbBaudRate.Location = new System.Drawing.Point(150, 20);
+            this.cmbBaudRate.Name = "cmbBaudRate";
+            this.cmbBaudRate.Size = new System.Drawing.Size(150, 21);
+            this.cmbBaudRate.Items.AddRange(new object[] { "1200", "2400", "4800", "9600", "19200", "38400" });
+            this.label2.AutoSize = true;
+            this.label2.Location = new System.Drawing.Point(20, 53);
+            this.label2.Text = "奇偶校验：";
+            this.cmbParity.Location = new System.Drawing.Point(150, 50);
+            this.cmbParity.Name = "cmbParity";
+            this.cmbParity.Size = new System.Drawing.Size(150, 21);
+            this.cmbParity.Items.AddRange(new object[] { "无校验", "奇校验", "偶校验" });
+            this.label3.AutoSize = true;
+            this.label3.Location = new System.Drawing.Point(20, 83);
+            this.label3.Text = "重复次数：";
+            this.txtRepeat.Location = new System.Drawing.Point(150, 80);
+            this.txtRepeat.Name = "txtRepeat";
+            this.txtRepeat.Size = new System.Drawing.Size(150, 21);
+            this.label4.AutoSize = true;
+            this.label4.Location = new System.Drawing.Point(20, 113);
+            this.label4.Text = "数据等待时间(ms)：";
+            this.txtWait.Location = new System.Drawing.Point(150, 110);
+            this.txtWait.Name = "txtWait";
+            this.txtWait.Size = new System.Drawing.Size(150, 21);
+            this.label5.AutoSize = true;
+            this.label5.Location = new System.Drawing.Point(20, 143);
+            this.label5.Text = "期待数据长度：";
+            this.txtExpectLength.Location = new System.Drawing.Point(150, 140);
+            this.txtExpectLength.Name = "txtExpectLength";
+            this.txtExpectLength.Size = new System.Drawing.Size(150, 21);
+            this.label6.AutoSize = true;
+            this.label6.Location = new System.Drawing.Point(20, 173);
+            this.label6.Text = "数据帧：";
+            this.txtFrame.Location = new System.Drawing.Point(150, 170);
+            this.txtFrame.Name = "txtFrame";
+            this.txtFrame.Size = new System.Drawing.Size(150, 21);
+            this.btnOK.Location = new System.Drawing.Point(60, 210);
+            this.btnOK.Name = "btnOK";
+            this.btnOK.Text = "确定";
+            this.btnOK.Click += new System.EventHandler(this.btnOK_Click);
+            this.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+            this.btnCancel.Location = new System.Drawing.Point(170, 210);
+            this.btnCancel.Name = "btnCancel";
+            this.btnCancel.Text = "取消";
+            this.ClientSize = new System.Drawing.Size(320, 250);
+            this.Controls.Add(this.label1);
+            this.Controls.Add(this.cmbBaudRate);
+            this.Controls.Add(this.label2);
+            this.Controls.Add(this.cmbParity);
+            this.Controls.Add(this.label3);
+            this.Controls.Add(this.txtRepeat);
+            this.Controls.Add(this.label4);
+            this.Controls.Add(this.txtWait);
+            this.Controls.Add(this.label5);
+            this.Controls.Add(this.txtExpectLength);
+            this.Controls.Add(this.label6);
+            this.Controls.Add(this.txtFrame);
+            this.Controls.Add(this.btnOK);
+            this.Controls.Add(this.btnCancel);
+            this.Name = "Set485Parameter";
+            this.Text = "485参数和数据设置";
+            this.ResumeLayout(false);
+            this.PerformLayout();
+        }
+        private System.Windows.Forms.Label label1;
+        private System.Windows.Forms.ComboBox cmbBaudRate;
+        private System.Windows.Forms.Label label2;
+        private System.Windows.Forms.ComboBox cmbParity;
+        private System.Windows.Forms.Label label3;
+        private System.Windows.Forms.TextBox txtRepeat;
+        private System.Windows.Forms.Label label4;
+        private System.Windows.Forms.TextBox txtWait;
+        private System.Windows.Forms.Label label5;
+        private System.Windows.Forms.TextBox txtExpectLength;
+        private System.Windows.Forms.Label label6;
+        private System.Windows.Forms.TextBox txtFrame;
+        private System.Windows.Forms.Button btnOK;
+        private System.Windows.Forms.Button btnCancel;
+    }
+}

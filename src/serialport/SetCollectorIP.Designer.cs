@@ -1,0 +1,60 @@
+namespace serialport
+{
+    partial class SetCollectorIP
+    {
+        private void InitializeComponent()
+        {
+            this.label1 = new System.Windows.Forms.Label();
+            this.txtIP = new System.Windows.Forms.TextBox();
+            this.label2 = new System.Windows.Forms.Label();
+            this.txtPort = new System.Windows.Forms.TextBox();
+            this.chkOuterSIM = new System.Windows.Forms.CheckBox();
+            this.btnOK = new System.Windows.Forms.Button();
+            this.btnCancel = new System.Windows.Forms.Button();
+            this.SuspendLayout();
+            this.label1.AutoSize = true;
+            this.label1.Location = new System.Drawing.Point(20, 23);
+            this.label1.Text = "IP地址：";
+            this.txtIP.Location = new System.Drawing.Point(150, 20);
+            this.txtIP.Name = "txtIP";
+            this.txtIP.Size = new System.Drawing.Size(150, 21);
+            this.label2.AutoSize = true;
+            this.label2.Location = new System.Drawing.Point(20, 53);
+            this.label2.Text = "端口：";
+            this.txtPort.Location = new System.Drawing.Point(150, 50);
+            this.txtPort.Name = "txtPort";
+            this.txtPort.Size = new System.Drawing.Size(150, 21);
+            this.chkOuterSIM.Location = new System.Drawing.Point(20, 80);
+            this.chkOuterSIM.Name = "chkOuterSIM";
+            this.chkOuterSIM.AutoSize = true;
+            this.chkOuterSIM.Text = "外置SIM";
+            this.btnOK.Location = new System.Drawing.Point(60, 120);
+            this.btnOK.Name = "btnOK";
+            this.btnOK.Text = "确定";
+            this.btnOK.Click += new System.EventHandler(this.btnOK_Click);
+            this.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+            this.btnCancel.Location = new System.Drawing.Point(170, 120);
+            this.btnCancel.Name = "btnCancel";
+            this.btnCancel.Text = "取消";
+            this.ClientSize = new System.Drawing.Size(320, 160);
+            this.Controls.Add(this.label1);
+            this.Controls.Add(this.txtIP);
+            this.Controls.Add(this.label2);
+            this.Controls.Add(this.txtPort);
+            this.Controls.Add(this.chkOuterSIM);
+            this.Controls.Add(this.btnOK);
+            this.Controls.Add(this.btnCancel);
+            this.Name = "SetCollectorIP";
+            this.Text = "设置终端IP和端口";
+            this.ResumeLayout(false);
+            this.PerformLayout();
+        }
+        private System.Windows.Forms.Label label1;
+        private System.Windows.Forms.TextBox txtIP;
+        private System.Windows.Forms.Label label2;
+        private System.Windows.Forms.TextBox txtPort;
+        private System.Windows.Forms.CheckBox chkOuterSIM;
+        private System.Windows.Forms.Button btnOK;
+        private System.Windows.Forms.Button btnCancel;
+    }
+}
