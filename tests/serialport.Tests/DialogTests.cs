@@ -13,14 +13,21 @@ namespace serialport.Tests
         private const string Vendor = "0A0B";
         private const string Meter = "1000000000012345";
 
+        /// <summary>
+        /// Shows, fills and confirms the dialog on the program's UI thread: Mono's X11 driver takes
+        /// all windows' events on one connection, so a window on a second thread can wait for ever.
+        /// </summary>
         private static T Press<T>(T dialog, string okButton, params string[] inputs) where T : Form
         {
-            dialog.Show();
-            for (int i = 0; i < inputs.Length; i += 2)
+            MeterTool.OnUi(() =>
             {
-                dialog.Controls[inputs[i]].Text = inputs[i + 1];
-            }
-            ((Button)dialog.Controls[okButton]).PerformClick();
+                dialog.Show();
+                for (int i = 0; i < inputs.Length; i += 2)
+                {
+                    dialog.Controls[inputs[i]].Text = inputs[i + 1];
+                }
+                ((Button)dialog.Controls[okButton]).PerformClick();
+            });
             return dialog;
         }
 
@@ -30,8 +37,11 @@ namespace serialport.Tests
             Form1.Addr = Terminal;
             Form1.Code = Vendor;
             SetCollectorIP ip = new SetCollectorIP();
-            ip.Show();
-            ((CheckBox)ip.Controls["chkOuterSIM"]).Checked = true;
+            MeterTool.OnUi(() =>
+            {
+                ip.Show();
+                ((CheckBox)ip.Controls["chkOuterSIM"]).Checked = true;
+            });
             Press(ip, "btnOK", "txtIP", "203.0.113.74", "txtPort", "5100");
 
             Assert.Equal("68812018123456780A0BCB00714A510088A916", ip.strIPPort);
@@ -96,7 +106,7 @@ namespace serialport.Tests
             SetCollectorIP dialog = new SetCollectorIP();
             dialog.Shown += (sender, e) => ((Button)dialog.Controls["btnCancel"]).PerformClick();
 
-            Assert.Equal(DialogResult.Cancel, dialog.ShowDialog());
+            Assert.Equal(DialogResult.Cancel, MeterTool.OnUi(() => dialog.ShowDialog()));
             Assert.Null(dialog.strIPPort);
         }
 
@@ -106,8 +116,11 @@ namespace serialport.Tests
             using (Form1 owner = new Form1())
             {
                 Settings dialog = new Settings();
-                dialog.Owner = owner;
-                dialog.Show();
+                MeterTool.OnUi(() =>
+                {
+                    dialog.Owner = owner;
+                    dialog.Show();
+                });
                 Assert.Equal("2400", dialog.Controls["cmbBaudRate"].Text);
                 Assert.Equal("Even", dialog.Controls["cmbParity"].Text);
 

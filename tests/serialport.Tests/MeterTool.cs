@@ -92,7 +92,6 @@ namespace serialport.Tests
                 Get<TextBox>("CollectCode").Text = "";
                 Get<TextBox>("txt_code").Text = "";
                 Get<CheckBox>("IsStart").Checked = false;
-                Get<CheckBox>("chkRecvHex").Checked = true;
             });
             Device.Clear();
         }

@@ -1,3 +1,5 @@
+using System;
+using System.IO.Ports;
 using System.Windows.Forms;
 using Xunit;
 using static serialport.Tests.MeterTool;
@@ -22,6 +24,42 @@ namespace serialport.Tests
             Assert.False(OnUi(() => MainForm.comport.IsOpen));
             Assert.Equal("打开端口", OnUi(() => Get<Button>("btnOpenCom").Text));
             Assert.False(OnUi(() => Get<Button>("btnSend").Enabled));
+        }
+
+        [Fact]
+        public void SettingsChosenInTheDialogAreUsedByTheNextOpen()
+        {
+            Port(false);
+            try
+            {
+                IAsyncResult click = MainForm.BeginInvoke(new Action(() => Get<ToolStripButton>("tsbtnSetting").PerformClick()));
+                Assert.Equal("设置", Answer(dialog =>
+                {
+                    dialog.Controls["cmbBaudRate"].Text = "9600";
+                    dialog.Controls["cmbDataBits"].Text = "7";
+                    dialog.Controls["cmbStopBits"].Text = "Two";
+                    dialog.Controls["cmbParity"].Text = "Odd";
+                    ((Button)dialog.Controls["btnOK"]).PerformClick();
+                }));
+                MainForm.EndInvoke(click);
+
+                Click("btnOpenCom");
+                Assert.Equal(9600, OnUi(() => MainForm.comport.BaudRate));
+                Assert.Equal(7, OnUi(() => MainForm.comport.DataBits));
+                Assert.Equal(StopBits.Two, OnUi(() => MainForm.comport.StopBits));
+                Assert.Equal(Parity.Odd, OnUi(() => MainForm.comport.Parity));
+            }
+            finally
+            {
+                Port(false);
+                OnUi(() =>
+                {
+                    MainForm.baudRate = 2400;
+                    MainForm.dataBits = 8;
+                    MainForm.stopBits = "1";
+                    MainForm.parity = "Even";
+                });
+            }
         }
 
         [Fact]
