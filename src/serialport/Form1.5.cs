@@ -23,7 +23,8 @@ namespace serialport
                 // With layout "12", an address shorter than 12 characters is left-padded to 10
                 // digits and given a "10" prefix. For example, "12345" becomes "100000012345".
                 // Inserting "0000" at position 2 then gives "10000000012345", which is 14 hex
-                // digits or 7 bytes.
+                // digits or 7 bytes. This local address is not used in this method; the sent frame
+                // comes entirely from the dialog.
                 if (addr.Length < 12)
                 {
                     addr = "10" + addr.PadLeft(10, '0');
@@ -39,7 +40,6 @@ namespace serialport
                 addr = addr.Insert(2, "00");
             }
 
-            Addr = addr;
             SetDelay setdelay = new SetDelay();
             setdelay.StartPosition = FormStartPosition.CenterScreen;
             setdelay.ShowDialog();
