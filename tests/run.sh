@@ -12,13 +12,15 @@ for project in tests/*/*.??proj; do
     name=$(basename "$project" | sed 's/\.[a-z]*proj$//')
     dotnet build "$project" -nologo -v q || { failed=$((failed + 1)); continue; }
     log=$(mktemp)
-    stubs/serial/run.sh mono "$runner" "$(dirname "$project")/bin/Debug/net48/$name.dll" -noappdomain -parallel none 2>&1 | tee "$log" | grep -v '^ *at \|ThreadAbortException'
+    # A home of its own, so that what Mono's file dialogs remember from other runs stays out.
+    home=$(mktemp -d)
+    HOME=$home stubs/serial/run.sh mono "$runner" "$(dirname "$project")/bin/Debug/net48/$name.dll" -noappdomain -parallel none 2>&1 | tee "$log" | grep -v '^ *at \|ThreadAbortException'
     summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$log")
     if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi
     set -- $(echo "$summary" | tr -dc '0-9 ')
     passed=$((passed + $1 - $2 - $3 - $4))
     failed=$((failed + $2 + $3))
-    rm -f "$log"
+    rm -rf "$log" "$home"
 done
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ]
