@@ -8,7 +8,7 @@ Imports System.Threading
 Public Module Program
     Private started As Boolean
 
-    Public Sub StartProgram()
+    Private Sub StartProgram()
         If started Then Return
         started = True
         Dim program As New Thread(Sub() GetType(SerialPort.Form2).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
