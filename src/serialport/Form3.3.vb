@@ -322,7 +322,7 @@ Partial Public Class Form3
         If Not (Int(Val(TextBox2.Text)) = Val(TextBox2.Text)) Or Val(TextBox2.Text) > 30 Then
             MsgBox("交流数据输入错，输入整数,数值范围应输入0-38 V,请重新输入！", MsgBoxStyle.OkOnly, "提示")
             Button21.ForeColor = Color.Black : Button21.Text = "交流AC" : TextBox2.Text = ""
-        ElseIf Button21.ForeColor = Color.Red Then
+        ElseIf Button21.Text = "交流输出正常" Then
             ' The AC colour is copied from the DC button, so a DC input error that turned Button22
             ' black also turns Button21 black.
             Button21.ForeColor = Button22.ForeColor : Button21.Text = "交流输出正常"

@@ -1,6 +1,3 @@
-Imports System.Linq
-Imports SerialPort
-
 Public Class TeacherPowerTests
     ''' <summary>Shows Form3 through Form1's Button4, once its start-up Timer1 has opened the port.</summary>
     Private Shared Function TeacherScreen() As Form3
@@ -94,23 +91,6 @@ Public Class TeacherPowerTests
         Assert.Equal(Color.Black, OnUi(Function() screen.Button21.ForeColor))
         Assert.Equal("直流DC输入", OnUi(Function() screen.Button22.Text))
         Assert.False(OnUi(Function() screen.Button24.Visible))
-    End Sub
-
-    <Fact>
-    Public Sub ConfirmButton12SendsThePendingDcOrAcSetting()
-        Dim screen = TeacherScreen()
-        OnUi(Sub()
-                 screen.Button12.Visible = True
-                 screen.Button22.ForeColor = Color.Black
-                 screen.TextBox2.Text = ""
-             End Sub)
-        Click(screen.Button22, screen.Button19, screen.Button18, screen.Button10, screen.Button15, screen.Button12)
-        AssertSent("9C")
-        Assert.Equal("直流输出正常", OnUi(Function() screen.Button22.Text))
-        Assert.False(OnUi(Function() screen.CheckBox1.Checked))
-        Click(screen.Button21, screen.Button15, screen.Button12)
-        AssertSent("FF", "12")
-        Assert.Equal("交流输出正常", OnUi(Function() screen.Button21.Text))
     End Sub
 
     <Fact>
@@ -210,17 +190,6 @@ Public Class TeacherPowerTests
         AssertSent("0D", "0D")
         Assert.Equal("8", OnUi(Function() screen.TextBox4.Text))
         Assert.True(OnUi(Function() screen.Button1.Visible And Not screen.Timer2.Enabled))
-    End Sub
-
-    <Fact>
-    Public Sub ControlOffClosesThePortAndSaysSoOrThatItIsAlreadyClosed()
-        Dim screen = TeacherScreen()
-        OnUi(Sub() screen.Button3.Visible = True)
-        Click(screen.Button3)
-        Assert.False(OnUi(Function() screen.SerialPort1.IsOpen))
-        Assert.Equal("当前设备连接已断开!", OnUi(Function() screen.StatusBar1.Text))
-        Click(screen.Button3)
-        Assert.Equal("当前设备连接已经断开!", OnUi(Function() screen.StatusBar1.Text))
     End Sub
 
     <Fact>

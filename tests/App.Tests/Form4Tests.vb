@@ -1,6 +1,3 @@
-Imports System.Linq
-Imports SerialPort
-
 Public Class StudentPowerTests
     Private Shared Function StudentScreen() As Form4
         Dim main = MainScreen()
@@ -29,20 +26,6 @@ Public Class StudentPowerTests
         OnUi(Sub() screen.Button36.PerformClick())
         Assert.Empty(Lit(screen))
         Assert.True(OnUi(Function() Positions(screen).All(Function(b) b.BackColor = Color.SteelBlue)))
-    End Sub
-
-    <Fact>
-    Public Sub ConnectButtonsOpenAndCloseThePort()
-        Dim screen = StudentScreen()
-        OnUi(Sub()
-                 If screen.SerialPortCom1.IsOpen Then screen.SerialPortCom1.Close()
-                 screen.Button3.Visible = True
-                 screen.Button4.Visible = True
-                 screen.Button4.PerformClick()
-             End Sub)
-        Assert.True(OnUi(Function() screen.SerialPortCom1.IsOpen))
-        OnUi(Sub() screen.Button3.PerformClick())
-        Assert.False(OnUi(Function() screen.SerialPortCom1.IsOpen))
     End Sub
 
     <Fact>

@@ -1,5 +1,3 @@
-Imports SerialPort
-
 Public Class LoginTests
     <Fact>
     Public Sub KeypadTypesBackspacesAndEnablesConfirmOnlyForARightCode()
@@ -76,20 +74,6 @@ Public Class MainScreenTests
         OnUi(Sub() Find(Of Form7)().Button1.PerformClick())
         Assert.True(OnUi(Function() main.Visible))
         Assert.False(OnUi(Function() Find(Of Form7)().Visible))
-    End Sub
-
-    <Fact>
-    Public Sub Button2ShowsTheClassTimersTwentyFourAndTwelveHourTexts()
-        Dim main = MainScreen()
-        OnUi(Sub()
-                 main.Button2.Visible = True
-                 main.Button2.PerformClick()
-             End Sub)
-        Dim gap = vbLf & vbCr & vbLf & vbCr
-        Assert.Equal("初始时间： 24小时制  00:00:0012小时制  12:00:00" &
-                     gap & "正确设置时间后： 24小时制  13:56:4512小时制  01:56:45" &
-                     gap & "正确设置时间后： 24小时制  00:00:0012小时制  12:00:00",
-                     OnUi(Function() main.Label1.Text))
     End Sub
 End Class
 

@@ -1,6 +1,3 @@
-Imports System.Linq
-Imports System.Threading
-
 ''' <summary>
 ''' Starts the program once, through its own Main, on a thread of its own, and runs test code on
 ''' that thread. The forms are the program's own default instances, found among the open forms.

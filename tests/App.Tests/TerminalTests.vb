@@ -1,7 +1,3 @@
-Imports System.Linq
-Imports System.Reflection
-Imports SerialPort
-
 ''' <summary>
 ''' The RS232 terminal frmMain, shown on the login program's UI thread beside its forms, through the
 ''' serial stand-in. Each test gets a terminal of its own, and closing it closes its port.
