@@ -171,7 +171,11 @@ Namespace SerialPort
                 MsgBox("当前设备已连接", MsgBoxStyle.OkOnly, "提示")
             Else
                 '当前窗口建立连接
-                SerialPortCom1.Open()
+                Try
+                    SerialPortCom1.Open()
+                Catch ex As Exception
+                    ' An absent or busy port stays closed, and the check below reports it.
+                End Try
                 If (SerialPortCom1.IsOpen) Then
 
                     '保持连接情况
@@ -263,7 +267,11 @@ Namespace SerialPort
                 MsgBox("当前设备已连接", MsgBoxStyle.OkOnly, "提示")
             Else
                 '当前窗口建立连接
-                SerialPortCom1.Open()
+                Try
+                    SerialPortCom1.Open()
+                Catch ex As Exception
+                    ' An absent or busy port stays closed, and the check below reports it.
+                End Try
                 If (SerialPortCom1.IsOpen) Then
                     '保持连接情况
                     Me.StatusBar1.Text = "当前设备连接成功!"
@@ -409,7 +417,11 @@ Namespace SerialPort
                 MsgBox("当前设备已连接", MsgBoxStyle.OkOnly, "提示")
             Else
                 '当前窗口建立连接
-                SerialPortCom1.Open()
+                Try
+                    SerialPortCom1.Open()
+                Catch ex As Exception
+                    ' An absent or busy port stays closed, and the check below reports it.
+                End Try
                 If (SerialPortCom1.IsOpen) Then
                     '保持连接情况
                     Me.StatusBar1.Text = "当前设备连接成功!"

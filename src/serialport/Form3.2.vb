@@ -11,9 +11,9 @@ Partial Public Class Form3
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
                 ' In decimal mode the digit is appended and the whole value divided by ten, so
-                ' "12" then 2 gives 122 / 10 = 12.2. Trim removes the leading space Str puts
-                ' before positive numbers.
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(2))) / 10
+                ' "12" then 2 gives 122 / 10 = 12.2; once the text has a point, later digits are
+                ' only appended. Trim removes the leading space Str puts before positive numbers.
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(2))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(2))
             End If
@@ -26,7 +26,7 @@ Partial Public Class Form3
                 ' CDbl and the conversion of the Double back to text both follow the current
                 ' culture, so the decimal separator shown depends on regional settings. CDbl
                 ' throws if the box holds text that is not a number.
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(2))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(2))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(2))
             End If
@@ -40,7 +40,7 @@ Partial Public Class Form3
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(3))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(3))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(3))
             End If
@@ -48,7 +48,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(3))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(3))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(3))
             End If
@@ -73,7 +73,7 @@ Partial Public Class Form3
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(4))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(4))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(4))
             End If
@@ -81,7 +81,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(4))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(4))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(4))
             End If
@@ -94,7 +94,7 @@ Partial Public Class Form3
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(5))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(5))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(5))
             End If
@@ -102,7 +102,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(5))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(5))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(5))
             End If
@@ -115,7 +115,7 @@ Partial Public Class Form3
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(6))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(6))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(6))
             End If
@@ -123,7 +123,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(6))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(6))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(6))
             End If
@@ -134,7 +134,7 @@ Partial Public Class Form3
     Private Sub Button11_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(0))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(0))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(0))
             End If
@@ -142,7 +142,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(0))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(0))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(0))
             End If
@@ -152,7 +152,7 @@ Partial Public Class Form3
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(7))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(7))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(7))
             End If
@@ -160,7 +160,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(7))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(7))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(7))
             End If
@@ -171,7 +171,7 @@ Partial Public Class Form3
     Private Sub Button8_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(8))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(8))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(8))
             End If
@@ -179,7 +179,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(8))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(8))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(8))
             End If
@@ -190,7 +190,7 @@ Partial Public Class Form3
     Private Sub Button9_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         If (Button22.ForeColor = Color.Red And Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(9))) / 10
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(9))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(9))
             End If
@@ -198,7 +198,7 @@ Partial Public Class Form3
 
         If (Button21.ForeColor = Color.Red And Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(9))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(9))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(9))
             End If

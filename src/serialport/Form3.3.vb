@@ -3,16 +3,21 @@ Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Opens the port if needed, then sends the DC frame and the AC frames for the typed values. An
-    ''' exception from Open leaves the handler before any checkbox, label or frame is touched.
+    ''' Opens the port if needed, then sends the DC frame and the AC frames for the typed values. A
+    ''' port that can't be opened ends the handler before any checkbox, label or frame is touched.
     ''' </summary>
     Private Sub Button12_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         If SerialPort1.IsOpen Then
-            ' The status text is set only when the port was already open, not right after opening
-            ' it here.
+            ' The status text is set when the port was already open or can't be opened, not right
+            ' after opening it here.
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         ' Maps a table index to a payload byte. There are 266 entries, 0 to 265, and the bytes
@@ -305,8 +310,8 @@ Partial Public Class Form3
             ' Higher volts give a lower index and so a smaller byte. For example, 12.5 gives 280 -
             ' 125 = 155, which is "9C", so the frame is "FB9CFC". A product that is not whole is
             ' rounded to the nearest index. For example, 12.34 gives 156.6, which becomes 157,
-            ' which is "9E".
-            sSend = "FB" + Trim(sChannels(280 - TextBox1.Text * 10)) + "FC"
+            ' which is "9E". From 28 V up the index stays 0, "16", as Button23 sends there.
+            sSend = "FB" + Trim(sChannels(Math.Max(280 - Val(TextBox1.Text) * 10, 0))) + "FC"
             ' Every frame is three bytes: FB, one payload byte, then FC. Six hex characters give
             ' an upper bound of 2, so the array holds 3 bytes.
             Dim aData(Len(sSend) \ 2 - 1) As Byte, iPos As Integer
@@ -317,9 +322,9 @@ Partial Public Class Form3
             Next
             SerialPort1.Write(aData, 0, aData.Length)
         End If
-        ' Accepts only whole numbers no greater than 30. On failure the AC label and colour are
-        ' reset, and no AC frame is sent this click.
-        If Not (Int(Val(TextBox2.Text)) = Val(TextBox2.Text)) Or Val(TextBox2.Text) > 30 Then
+        ' Accepts only whole numbers from 0 to 30. On failure the AC label and colour are reset,
+        ' and no AC frame is sent this click.
+        If Not (Int(Val(TextBox2.Text)) = Val(TextBox2.Text)) Or Val(TextBox2.Text) > 30 Or Val(TextBox2.Text) < 0 Then
             MsgBox("交流数据输入错，输入整数,数值范围应输入0-38 V,请重新输入！", MsgBoxStyle.OkOnly, "提示")
             Button21.ForeColor = Color.Black : Button21.Text = "交流AC" : TextBox2.Text = ""
         ElseIf Button21.Text = "交流输出正常" Then
@@ -328,9 +333,9 @@ Partial Public Class Form3
             Button21.ForeColor = Button22.ForeColor : Button21.Text = "交流输出正常"
             Dim iPos1, iPos2, iPos3, iPos4 As Integer, aData1(), aData2(), aData3(), aData4() As Byte
             Dim sSend1, sSend2, sSend3, sSend4 As String
-            ' The text is compared with the numeric Case values after conversion to a number, so
-            ' "07" matches Case 7.
-            Select Case TextBox2.Text
+            ' The leading number the check above read is compared with the Case values, so "07"
+            ' and "7V" match Case 7.
+            Select Case Val(TextBox2.Text)
                 ' Each of levels 0 to 7 sends FBFFFC first. Levels 1 to 7 then send one to three
                 ' of FB10FC, FB11FC and FB12FC, always in that order.
                 Case 0
@@ -414,12 +419,19 @@ Partial Public Class Form3
                     Next
                     SerialPort1.Write(aData1, 0, aData1.Length)
 
-                    sSend2 = "FB12FC"
+                    sSend2 = "FB10FC"
                     ReDim aData2((Len(sSend2)) \ 2 - 1)
                     For iPos2 = 1 To Len(sSend2) Step 2
                         aData2((iPos2 - 1) / 2) = Val("&H" + Mid(sSend2, iPos2, 2))
                     Next
                     SerialPort1.Write(aData2, 0, aData2.Length)
+
+                    sSend3 = "FB12FC"
+                    ReDim aData3((Len(sSend3)) \ 2 - 1)
+                    For iPos3 = 1 To Len(sSend3) Step 2
+                        aData3((iPos3 - 1) / 2) = Val("&H" + Mid(sSend3, iPos3, 2))
+                    Next
+                    SerialPort1.Write(aData3, 0, aData3.Length)
                 Case 6
                     sSend1 = "FBFFFC"
                     ReDim aData1((Len(sSend1)) \ 2 - 1)

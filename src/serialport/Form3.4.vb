@@ -15,14 +15,18 @@ Partial Public Class Form3
         Button22.Text = "直流DC输入"
         Button22.ForeColor() = Color.Black
         Button23.Visible = False
-        ' Open throws if the port cannot be opened, which ends the handler before the check boxes
-        ' are cleared or anything is sent.
+        ' If the port cannot be opened, the status bar says so and the handler ends before the
+        ' check boxes are cleared or anything is sent.
         If SerialPort1.IsOpen Then
             StatusBar1.Text = ("当前设备连接成功!系统控制处于正常状态！")
 
         Else
-            SerialPort1.Open()
-
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
         ' Codes fall as the voltage rises because the index counts down from 280 tenths. Repeated
         ' neighbours, such as indices 4 and 5 both "1A", make 27.6 V and 27.5 V send the same
@@ -304,9 +308,10 @@ Partial Public Class Form3
             Button22.ForeColor() = Color.Black
             Button22.Text = "直流DC输入"
             Button23.Visible = False
-            ' Clearing the text makes Val return 0 in the checks below, so a value over 36 V still
-            ' falls into the below-2.1 branch and sends FBF6FC twice.
+            ' The rejected value sends nothing; the cleared text would read as 0 in the checks
+            ' below.
             TextBox1.Text = ""
+            Exit Sub
         End If
         If Val(TextBox1.Text) < 2.1 Then
             '直流1
@@ -338,7 +343,7 @@ Partial Public Class Form3
         End If
         If (Val(TextBox1.Text) >= 2.1) And (Val(TextBox1.Text) < 28) Then
             '直流1
-            Dim msgtosent1 As String = "FB" & Trim(CMD1(CInt(280 - (TextBox1.Text * 10)))) & "FC"
+            Dim msgtosent1 As String = "FB" & Trim(CMD1(CInt(280 - (Val(TextBox1.Text) * 10)))) & "FC"
             Dim buffer1(0 To (Len(msgtosent1) \ 2) - 1) As Byte
             Dim stringlen1 As Integer
             For stringlen1 = 1 To Len(msgtosent1) Step 2

@@ -14,8 +14,13 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            ' If Open throws, the handler stops here and no frame is written.
-            SerialPort1.Open()
+            ' If the port can't be opened, the handler stops here and no frame is written.
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
 
@@ -26,9 +31,8 @@ Partial Public Class Form3
         Button24.Visible = False
 
         ' Val reads the leading number and drops spaces, so empty or non-numeric text gives 0 and
-        ' passes. Negative values pass too. Only values above 30 are rejected, and 30.5 counts as
-        ' above 30.
-        If Val(TextBox2.Text) > 30 Then
+        ' passes. Only values above 30 or below 0 are rejected, and 30.5 counts as above 30.
+        If Val(TextBox2.Text) > 30 Or Val(TextBox2.Text) < 0 Then
             ' After this message no voltage frame is sent, but the group resend at the end of the
             ' handler still runs.
             MsgBox("交流数据输入错，输入整数,数值范围应输入0-30V,请重新输入！", , "提示")
@@ -40,7 +44,7 @@ Partial Public Class Form3
         Else
 
             ' Matching is on the exact text, not on the Val result, so only the strings "0" to
-            ' "30" send voltage frames. Text such as "05", " 5", "5.0", "-1", "3 0" or "" passes
+            ' "30" send voltage frames. Text such as "05", " 5", "5.0", "3 0" or "" passes
             ' the range check, matches no Case and sends nothing here; the group resend still
             ' runs.
             Select Case TextBox2.Text

@@ -17,21 +17,26 @@ Partial Public Class Form3
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        ' Timer1 disables itself first, so it acts once per enable, and it can't tick again while
+        ' the message box below is open.
+        Timer1.Enabled = False
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
             MsgBox("当前设备已连接", vbOKOnly, "提示")
         Else
             ' Open is called only when the port is closed, because opening an already open port
             ' throws.
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                ' An absent or busy port stays closed, and the check below reports it.
+            End Try
             If SerialPort1.IsOpen Then
                 StatusBar1.Text = "当前设备连接成功!"
             Else
                 StatusBar1.Text = "当前设备连接失败!"
             End If
         End If
-        ' Whichever branch ran, Timer1 disables itself, so it acts once per enable.
-        Timer1.Enabled = False
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
@@ -79,7 +84,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         Timer2.Enabled = True
@@ -101,7 +111,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         Button31.Enabled = True

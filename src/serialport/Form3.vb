@@ -41,7 +41,11 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                ' An absent or busy port stays closed, and the check below reports it.
+            End Try
             If SerialPort1.IsOpen Then
                 StatusBar1.Text = "当前设备连接成功!"
             Else
@@ -82,7 +86,11 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                ' An absent or busy port stays closed, and the check below reports it.
+            End Try
             If SerialPort1.IsOpen Then
                 StatusBar1.Text = "当前设备连接成功!"
             Else
@@ -121,11 +129,16 @@ Partial Public Class Form3
         Dim szCmd1 As String
 
         ' The port is opened on demand before any write. The status text is set only when it was
-        ' already open.
+        ' already open, or when it can't be opened, which ends the handler.
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         ' Interlock: Button5 Black means 300V is off. Both handlers test the other button's colour
@@ -180,7 +193,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         ' Mirror of the interlock in Button4: 300V may switch only while 240V is Black.
@@ -281,7 +299,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         ' Matching is on exact label text. If a label differs from these strings by any character,
@@ -415,7 +438,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         If Button28.Text = "C组OFF" Then
@@ -481,7 +509,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
 
         If Button28.Text = "C组OFF" Then
@@ -514,7 +547,12 @@ Partial Public Class Form3
         If SerialPort1.IsOpen Then
             StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
         Else
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception
+                StatusBar1.Text = "当前设备连接失败!"
+                Exit Sub
+            End Try
         End If
         If Button27.Text = "D组OFF" Then
             Button27.Text = "D组ON"
@@ -573,16 +611,16 @@ Partial Public Class Form3
         If (Button22.ForeColor = Color.Red) And (Button22.Text = "直流待设") Then
             If CheckBox1.Checked = True Then
                 ' Str(1) gives " 1" with a leading sign space, hence the Trim. With the box
-                ' checked, the value is divided by 10 after each digit: "12" becomes "121", then
-                ' 12.1. Pressing again gives 12.11 / 10 = 1.211. An empty box gives 0.1.
-                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(1))) / 10
+                ' checked, the first digit is divided by 10: "12" becomes "121", then 12.1. Once
+                ' the text has a point, digits are only appended: 12.11. An empty box gives 0.1.
+                TextBox1.Text = CDbl(TextBox1.Text + Trim(Str(1))) / If(InStr(TextBox1.Text, ".") > 0, 1, 10)
             Else
                 TextBox1.Text = TextBox1.Text + Trim(Str(1))
             End If
         End If
         If (Button21.ForeColor = Color.Red) And (Button21.Text = "交流待设") Then
             If CheckBox2.Checked = True Then
-                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(1))) / 10
+                TextBox2.Text = CDbl(TextBox2.Text + Trim(Str(1))) / If(InStr(TextBox2.Text, ".") > 0, 1, 10)
             Else
                 TextBox2.Text = TextBox2.Text + Trim(Str(1))
             End If

@@ -92,8 +92,12 @@ Public Class Form4
             MsgBox("当前设备已连接", , "提示")
         Else
             ' Open can still throw when the named port does not exist or another process holds it.
-            ' The IsOpen check above does not cover those cases.
-            SerialPortCom1.Open() '打开串口按钮事件
+            ' The IsOpen check above does not cover those cases, so the operator is told here.
+            Try
+                SerialPortCom1.Open() '打开串口按钮事件
+            Catch ex As Exception
+                MsgBox("当前设备连接失败!", , "提示")
+            End Try
             If SerialPortCom1.IsOpen = True Then
             End If
         End If

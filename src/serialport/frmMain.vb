@@ -325,7 +325,7 @@ Public Class frmMain
         End Try
     End Sub
     Sub Send_Bytes(ByVal message As String)
-        If Not IsNumeric(Me.txtSend.Text) Then
+        If Not IsNumeric(Me.txtSend.Text) Or Val(message) < 0 Then
             MsgBox("Attention: you cannot enter chars, but only numbers less than 256", MsgBoxStyle.Information, "Info")
             Me.txtSend.Text = String.Empty
             Me.txtSend.Focus()
@@ -407,17 +407,18 @@ Public Class frmMain
         End Try
     End Sub
     Private Sub DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
-        ' DataReceived runs on a thread-pool thread, not the UI thread. Invoke hands updateRTB to
-        ' the UI thread and blocks this thread until it returns, because controls may only be
-        ' touched from the thread that created them.
-        rtbDisplay.Invoke(New myDelegate(AddressOf updateRTB))
+        ' DataReceived runs on a thread-pool thread, not the UI thread. BeginInvoke hands updateRTB
+        ' to the UI thread, because controls may only be touched from the thread that created
+        ' them, and doesn't wait for it: Close on the UI thread waits for this handler to return.
+        rtbDisplay.BeginInvoke(New myDelegate(AddressOf updateRTB))
     End Sub
     ''' <summary>
     ''' The receive handling follows whichever send mode is selected when data arrives. Text modes
-    ''' read everything buffered, while the byte modes read one byte and show it as a decimal
-    ''' number.
+    ''' read everything buffered, while the byte modes read each buffered byte and show it as a
+    ''' decimal number. Run after the port was closed, it reads nothing.
     ''' </summary>
     Sub updateRTB()
+        If SerialPort1.IsOpen = False Then Exit Sub
         Try
             With rtbDisplay
                 If RadioButton1.Checked = True Then
@@ -429,16 +430,20 @@ Public Class frmMain
                     .ScrollToCaret()
                 ElseIf RadioButton2.Checked = True Then
                     .SelectionColor = Color.Green
-                    .AppendText(SerialPort1.ReadByte)
-                    System.Threading.Thread.Sleep(Val(Me.txtDelayRX.Text))
-                    .AppendText(vbCr)
+                    Do While SerialPort1.BytesToRead > 0
+                        .AppendText(SerialPort1.ReadByte)
+                        System.Threading.Thread.Sleep(Val(Me.txtDelayRX.Text))
+                        .AppendText(vbCr)
+                    Loop
                     Me.txtSend.Text = String.Empty
                     Me.txtSend.Focus()
                     .ScrollToCaret()
                 ElseIf RadioButton3.Checked = True Then
                     .SelectionColor = Color.Blue
-                    .AppendText(SerialPort1.ReadByte & vbCrLf)
-                    System.Threading.Thread.Sleep(Val(Me.txtDelayRX.Text))
+                    Do While SerialPort1.BytesToRead > 0
+                        .AppendText(SerialPort1.ReadByte & vbCrLf)
+                        System.Threading.Thread.Sleep(Val(Me.txtDelayRX.Text))
+                    Loop
                     Me.txtSend.Text = String.Empty
                     Me.txtSend.Focus()
                     .ScrollToCaret()

@@ -59,8 +59,8 @@ Public Class TeacherPowerTests
         Click(screen.Button22)
         Assert.Equal("直流待设", OnUi(Function() screen.Button22.Text))
         Assert.True(OnUi(Function() screen.Button23.Visible And Not screen.Button24.Visible And screen.Button10.Enabled))
-        Click(screen.Button19, screen.Button18, screen.Button10, screen.Button15)
-        Assert.Equal("12.5", OnUi(Function() screen.TextBox1.Text))
+        Click(screen.Button19, screen.Button18, screen.Button10, screen.Button15, screen.Button17)
+        Assert.Equal("12.53", OnUi(Function() screen.TextBox1.Text))
         Click(screen.Button23)
         AssertSent("9C", "9C")
         Assert.Equal("直流DC输入", OnUi(Function() screen.Button22.Text))
@@ -71,6 +71,19 @@ Public Class TeacherPowerTests
         AssertSent("F6", "F6")
         Click(screen.Button22, screen.Button17, screen.Button11, screen.Button23)
         AssertSent("16", "16")
+
+        ' Over 36 V is refused and sends nothing; a unit after the volts is read as Val reads it.
+        OnUi(Sub()
+                 screen.Button22.PerformClick()
+                 screen.TextBox1.Text = "40"
+             End Sub)
+        Answer(Sub() screen.Button23.PerformClick(), Sub(box) box.Close())
+        OnUi(Sub()
+                 screen.Button22.PerformClick()
+                 screen.TextBox1.Text = "12.5V"
+                 screen.Button23.PerformClick()
+             End Sub)
+        AssertSent("9C", "9C")
     End Sub
 
     <Fact>
@@ -91,6 +104,36 @@ Public Class TeacherPowerTests
         Assert.Equal(Color.Black, OnUi(Function() screen.Button21.ForeColor))
         Assert.Equal("直流DC输入", OnUi(Function() screen.Button22.Text))
         Assert.False(OnUi(Function() screen.Button24.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub Timer1AndEachButtonThatOpensThePortSayWhenItCannot()
+        Dim screen = TeacherScreen()
+        Dim name = OnUi(Function() screen.SerialPort1.PortName)
+        OnUi(Sub()
+                 screen.SerialPort1.Close()
+                 screen.SerialPort1.PortName = "/dev/absent"
+                 screen.Button4.Enabled = True : screen.Button5.Enabled = True
+                 screen.Button23.Visible = True : screen.Button24.Visible = True
+                 screen.Timer1.Enabled = True
+             End Sub)
+        Try
+            WaitFor(Function() OnUi(Function() Not screen.Timer1.Enabled))
+            Assert.Equal("当前设备连接失败!", OnUi(Function() screen.StatusBar1.Text))
+            For Each button In {screen.Button21, screen.Button22, screen.Button4, screen.Button5, screen.Button30, screen.Button29,
+                                screen.Button28, screen.Button27, screen.Button7, screen.Button25, screen.Button23, screen.Button24}
+                OnUi(Sub() screen.StatusBar1.Text = "")
+                ' Button21 and Button22 also ask for a connection in a message box.
+                If button Is screen.Button21 Or button Is screen.Button22 Then
+                    Answer(Sub() button.PerformClick(), Sub(box) box.Close())
+                Else
+                    Click(button)
+                End If
+                Assert.Equal(button.Name & " 当前设备连接失败!", OnUi(Function() button.Name & " " & screen.StatusBar1.Text))
+            Next
+        Finally
+            OnUi(Sub() screen.SerialPort1.PortName = name)
+        End Try
     End Sub
 
     <Fact>

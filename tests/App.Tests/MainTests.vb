@@ -39,6 +39,19 @@ Public Class MainScreenTests
         WaitFor(Function() OnUi(Function() Not main.Timer2.Enabled))
         Assert.True(OnUi(Function() main.SerialPortCom1.IsOpen))
         Assert.Equal("当前设备连接成功!", OnUi(Function() main.StatusBar1.Text))
+
+        Dim name = OnUi(Function() main.SerialPortCom1.PortName)
+        OnUi(Sub()
+                 main.SerialPortCom1.Close()
+                 main.SerialPortCom1.PortName = "/dev/absent"
+                 main.Timer2.Enabled = True
+             End Sub)
+        Try
+            WaitFor(Function() OnUi(Function() Not main.Timer2.Enabled))
+            Assert.Equal("当前设备连接失败!", OnUi(Function() main.StatusBar1.Text))
+        Finally
+            OnUi(Sub() main.SerialPortCom1.PortName = name)
+        End Try
     End Sub
 
     <Fact>

@@ -69,7 +69,7 @@ Public Class TerminalTests
         OnUi(Sub() terminal.ConnectToolStripMenuItem.PerformClick())
         Device.Clear()
         OnUi(Sub() Send(terminal.RadioButton1, "Hi"))
-        For Each refused In {"A", "300"}
+        For Each refused In {"A", "300", "-5"}
             Assert.Equal("Info", Answer(Sub() Send(terminal.RadioButton2, refused), Sub(box) box.Close()))
             Assert.Equal("", OnUi(Function() terminal.txtSend.Text))
         Next
@@ -81,16 +81,34 @@ Public Class TerminalTests
         Assert.Equal("48 69 0D 0A 41 42 43", Device.Receive(7))
     End Sub
 
+    ''' <summary>
+    ''' Once the device's count bytes wait, calls the DataReceived handler as the port's event
+    ''' thread would, since Mono never raises it, while the UI thread waits for that thread as
+    ''' Close does; then waits until the display has read them.
+    ''' </summary>
+    Private Sub Receive(count As Integer)
+        WaitFor(Function() OnUi(Function() terminal.SerialPort1.BytesToRead) = count)
+        Dim handler = GetType(frmMain).GetMethod("DataReceived", BindingFlags.NonPublic Or BindingFlags.Instance)
+        OnUi(Sub()
+                 Dim events As New Thread(Sub() handler.Invoke(terminal, {terminal.SerialPort1, Nothing}))
+                 events.Start()
+                 Assert.True(events.Join(2000))
+             End Sub)
+        WaitFor(Function() OnUi(Function() terminal.SerialPort1.BytesToRead) = 0)
+    End Sub
+
     <Fact>
     Public Sub BytesFromTheDeviceAppearInTheDisplay()
         OnUi(Sub() terminal.ConnectToolStripMenuItem.PerformClick())
         Device.Send(New Byte() {&H4F, &H4B, 13, 10})
-        WaitFor(Function() OnUi(Function() terminal.SerialPort1.BytesToRead) = 4)
-        ' Mono never raises SerialPort.DataReceived, so the test calls its handler as the port's
-        ' event thread would.
-        GetType(frmMain).GetMethod("DataReceived", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(terminal, {terminal.SerialPort1, Nothing})
+        Receive(4)
         Assert.Contains("OK", OnUi(Function() terminal.rtbDisplay.Text))
         Assert.True(OnUi(Function() terminal.ClearBufferToolStripMenuItem.Enabled))
+        ' Byte mode shows each byte of a burst as its number.
+        OnUi(Sub() terminal.RadioButton2.Checked = True)
+        Device.Send(New Byte() {65, 66, 67})
+        Receive(3)
+        Assert.Matches("65\s+66\s+67\s*$", OnUi(Function() terminal.rtbDisplay.Text))
     End Sub
 
     <Fact>
