@@ -183,7 +183,7 @@ namespace serialport
 				{
 					Log.Write(this.txtReceived, "无磁模块复位成功！", "接收");
 				}
-				if (text.Length == 38 && text.Substring(0, 2) == "68" && text.Substring(text.Length - 2, 2) == "16")
+				if (text.Length == 38 && text.Substring(0, 2) == "68" && text.Substring(0, 4) != "6897" && text.Substring(0, 4) != "6891" && text.Substring(text.Length - 2, 2) == "16")
 				{
 					string samplingWF3002DataMsg = GetSamplingWF3002DataMsg(text);
 					Log.Write(this.txtReceived, samplingWF3002DataMsg, "接收");
@@ -235,7 +235,7 @@ namespace serialport
 					this.timerReceived.Enabled = false;
 					return;
 				}
-				if (text.Substring(0, 4) == "6899" && text.Substring(text.Length - 2, 2) == "16")
+				if (text.Length == 24 && text.Substring(0, 4) == "6899" && text.Substring(text.Length - 2, 2) == "16")
 				{
 					string terminalAddr = text.Substring(4, 12).Replace(" ", "");
 					string vendorCode = text.Substring(16, 4).Replace(" ", "");
@@ -351,8 +351,7 @@ namespace serialport
 						statusText,
 						"\r\n电池电压：",
 						voltage.ToString(),
-						"V  \r\n",
-						statusText
+						"V"
 					}), "接收");
 					this.timerReceived.Enabled = false;
 					return;
@@ -705,20 +704,19 @@ namespace serialport
 					{
 						valveText += "阀门状态：关；";
 					}
-					// These lines assign otherText instead of appending to it. The attack and
-					// battery text built above is therefore replaced by the emergency count when
-					// one of these values matches.
+					// Only the low two bits of the flag byte encode the emergency count, as binary
+					// text.
 					if (flagBits.Substring(6, 2) == "00")
 					{
-						otherText = "应急次数：0次；";
+						otherText += "应急次数：0次；";
 					}
 					if (flagBits.Substring(6, 2) == "01")
 					{
-						otherText = "应急次数：1次；";
+						otherText += "应急次数：1次；";
 					}
-					if (flagBits.Substring(6, 2) == "02")
+					if (flagBits.Substring(6, 2) == "10")
 					{
-						otherText = "应急次数：2次；";
+						otherText += "应急次数：2次；";
 					}
 					if (flagBits.Substring(5, 1) == "0")
 					{
@@ -752,68 +750,66 @@ namespace serialport
 					{
 						otherText += "上传地址：测试平台；";
 					}
-					// Only the low two bits of the flag byte encode the emergency count, and only
-					// the values 00 and 01 can match the tests below.
-					Convert.ToString(Convert.ToInt32(text.Substring(46, 2), 16), 2).PadLeft(8, '0');
+					string reasonBits = Convert.ToString(Convert.ToInt32(text.Substring(46, 2), 16), 2).PadLeft(8, '0');
 					string openReason = "开阀原因：";
 					string closeReason = "关阀原因：";
-					if (statusBits.Substring(0, 1) == "0")
+					if (reasonBits.Substring(0, 1) == "0")
 					{
 						openReason += "50 吨报警后用户卡开阀；";
 					}
-					if (statusBits.Substring(0, 1) == "1")
+					if (reasonBits.Substring(0, 1) == "1")
 					{
 						closeReason += "50 吨报警关阀；";
 					}
-					if (statusBits.Substring(1, 1) == "0")
+					if (reasonBits.Substring(1, 1) == "0")
 					{
 						openReason += "2 吨报警后用户卡开阀；";
 					}
-					if (statusBits.Substring(1, 1) == "1")
+					if (reasonBits.Substring(1, 1) == "1")
 					{
 						closeReason += "2 吨报警关阀；";
 					}
-					if (statusBits.Substring(2, 1) == "0")
+					if (reasonBits.Substring(2, 1) == "0")
 					{
 						openReason += "红外开阀；";
 					}
-					if (statusBits.Substring(2, 1) == "1")
+					if (reasonBits.Substring(2, 1) == "1")
 					{
 						closeReason += "红外关阀；";
 					}
-					if (statusBits.Substring(3, 1) == "1")
+					if (reasonBits.Substring(3, 1) == "1")
 					{
 						closeReason += "攻击关阀；";
 					}
-					if (statusBits.Substring(4, 1) == "0")
+					if (reasonBits.Substring(4, 1) == "0")
 					{
 						openReason += "NB 远程开阀；";
 					}
-					if (statusBits.Substring(4, 1) == "1")
+					if (reasonBits.Substring(4, 1) == "1")
 					{
 						closeReason += "NB 远程关阀；";
 					}
-					if (statusBits.Substring(5, 1) == "0")
+					if (reasonBits.Substring(5, 1) == "0")
 					{
 						openReason += "应急卡开阀；";
 					}
-					if (statusBits.Substring(5, 1) == "1")
+					if (reasonBits.Substring(5, 1) == "1")
 					{
 						closeReason += "清零卡关阀；";
 					}
-					if (statusBits.Substring(6, 1) == "0")
+					if (reasonBits.Substring(6, 1) == "0")
 					{
 						openReason += "正常开阀；";
 					}
-					if (statusBits.Substring(6, 1) == "1")
+					if (reasonBits.Substring(6, 1) == "1")
 					{
 						closeReason += "欠费关阀；";
 					}
-					if (statusBits.Substring(7, 1) == "0")
+					if (reasonBits.Substring(7, 1) == "0")
 					{
 						openReason += "万用卡开阀；";
 					}
-					if (statusBits.Substring(7, 1) == "1")
+					if (reasonBits.Substring(7, 1) == "1")
 					{
 						closeReason += "出厂关阀；";
 					}
@@ -1266,19 +1262,16 @@ namespace serialport
 						{
 							this.dtTemp = excelTable.Clone();
 						}
-						if (this.dtTemp.Rows.Count > 0)
+						DataRow tempRow = this.dtTemp.NewRow();
+						tempRow.ItemArray = new object[]
 						{
-							DataRow tempRow = this.dtTemp.NewRow();
-							tempRow.ItemArray = new object[]
-							{
-								rowAddr,
-								imei,
-								cimi,
-								iccid,
-								csq
-							};
-							this.dtTemp.Rows.Add(tempRow);
-						}
+							rowAddr,
+							imei,
+							cimi,
+							iccid,
+							csq
+						};
+						this.dtTemp.Rows.Add(tempRow);
 						TypeConvert typeConvert = new TypeConvert();
 						// The grid is checked separately, because it can contain rows that came
 						// from neither table.
@@ -1995,7 +1988,7 @@ namespace serialport
 						switch2Text = Convert.ToString("关");
 					}
 					string lenHex = text.Substring(34, 2);
-					string rs485Length = Convert.ToInt32(lenHex, 16).ToString();
+					string rs485Length = switchBits.Substring(4, 1) == "1" ? Convert.ToInt32(lenHex, 16).ToString() : "0";
 					string rs485Frame = text.Substring(36, Convert.ToInt16(rs485Length) * 2);
 					string powerHex = text.Substring(text.Length - 8, 2);
 					string power = Convert.ToInt32(powerHex, 16).ToString();
@@ -3125,7 +3118,6 @@ namespace serialport
 					paramText = paramText + "参数6   服务器地址 " + server + "\r\n";
 					string apn = text.Substring(156, 64);
 					apn = this.ConvertAscill(apn);
-					apn = "CMNET";
 					paramText = paramText + "参数7   APN信息 " + apn + "\r\n";
 					string reconnectCount = text.Substring(222, 2);
 					reconnectCount = Convert.ToInt32(reconnectCount, 16).ToString();

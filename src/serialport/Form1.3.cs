@@ -429,6 +429,11 @@ namespace serialport
             // builds its frame from these values.
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
 
             SetCollectorIP setipport = new SetCollectorIP();
 
@@ -453,6 +458,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
+            setipport.Dispose();
         }
 
         /// <summary>
@@ -469,6 +475,11 @@ namespace serialport
 
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
 
             SetCollectorAddr collectorAddr = new SetCollectorAddr();
             collectorAddr.StartPosition = FormStartPosition.CenterScreen;
@@ -486,6 +497,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
+            collectorAddr.Dispose();
         }
         /// <summary>
         /// 模拟量报警上下限配置
@@ -501,6 +513,11 @@ namespace serialport
 
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
 
             SetLimit setlimit = new SetLimit();
             setlimit.StartPosition = FormStartPosition.CenterScreen;
@@ -521,6 +538,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
+            setlimit.Dispose();
         }
 
         /// <summary>
@@ -537,6 +555,11 @@ namespace serialport
 
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
 
             Set485Parameter set485 = new Set485Parameter();
             set485.StartPosition = FormStartPosition.CenterScreen;
@@ -554,6 +577,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
+            set485.Dispose();
         }
 
         /// <summary>
@@ -569,6 +593,11 @@ namespace serialport
             }
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
 
             SetCollectorTime setcollectorTime = new SetCollectorTime();
             setcollectorTime.StartPosition = FormStartPosition.CenterParent;
@@ -586,6 +615,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
+            setcollectorTime.Dispose();
         }
 
         /// <summary>
@@ -653,6 +683,11 @@ namespace serialport
 
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
 
             SetBackup setcollectorTime = new SetBackup();
             setcollectorTime.StartPosition = FormStartPosition.CenterScreen;
@@ -671,6 +706,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
+            setcollectorTime.Dispose();
         }
         /// <summary>
         /// 清除备份数据命令

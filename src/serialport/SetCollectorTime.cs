@@ -92,6 +92,7 @@ namespace serialport
 
                     //收集器地址
                     string station_addr = Form1.Addr;
+                    station_addr = station_addr.Insert(2, "00 00");
                     string buff = "68 " + station_addr + " 35 34 1F 00" + str;
                     buff = buff.Replace(" ", "");
 

@@ -1,5 +1,6 @@
 using System;
 using System.IO.Ports;
+using System.Linq;
 using System.Windows.Forms;
 using Xunit;
 using static serialport.Tests.MeterTool;
@@ -95,6 +96,37 @@ namespace serialport.Tests
             Assert.Contains("接收：68 10 00 00 12 34 56 78 90 81 0A 90 1F 00 00 01 23 45 00 00 64 23 16", LogText);
             Assert.Contains("表数据：123.45", LogText);
             Assert.Equal("101234567890", OnUi(() => Get<TextBox>("CollectAddr").Text));
+        }
+
+        [Fact]
+        public void EachReplyIsDecodedByTheBranchOfItsFrame()
+        {
+            Meter("");
+
+            // The terminal's clock and IP replies are as long as a WF-3-002 sampling frame.
+            Device.Send(Device.Frame("68 97 00 00 12 34 56 97 12 34 08 25 01 02 03 04 05"));
+            WaitFor(() => LogText.Contains("表地址：000012345697；厂商代码：1234；设置时钟成功！"));
+            Device.Send(Device.Frame("68 91 00 00 12 34 56 91 12 34 7F 00 00 01 51 00 88"));
+            WaitFor(() => LogText.Contains("IP地址与端口：127.0.0.1 5100"));
+
+            // The terminal's full parameter reply.
+            Device.Send(Device.Frame("68 99 00 00 12 34 56 99 12 34 7F 00 00 01 51 00 88 10 00 05 00 00 00 00 01 23 45 00 06 78 90 00 64 00 0A 00 C8 00 14 08 25 01 02 03 04 05 03 05 04 00 19 08 00"));
+            WaitFor(() => LogText.Contains("通道一报警上限：100 ；通道一报警下限：10"));
+
+            // The RF card reply: no status bit set, the reason byte gives the 50-ton close.
+            Device.Send(Device.Frame("68 10 00 00 00 00 00 00 25 82 13 90 1F 00 00 64 00 05 25 00 0A 00 00 80 00 00 00 64"));
+            WaitFor(() => LogText.Contains("射频卡相关数据应答帧：表地址：100000000025"));
+            Assert.Contains("关阀原因：50 吨报警关阀；", LogText);
+
+            // LoRa standard data with the 485 block off and both analog values on.
+            Device.Send(Device.Frame("68 51 00 00 12 34 56 51 12 34 25 01 02 03 04 05 0C 10 00 00 00 00 02 14 78 64"));
+            WaitFor(() => LogText.Contains("LoRa返回标准数据：表地址：000012345651"));
+            Assert.Contains("485数据长度：0；", LogText);
+
+            // The meter's parameters, all bytes 20 but the APN CMIOT.
+            Device.Send(Device.Frame("68 10 00 00 00 00 00 00 42 F0 F1 F2 F3 F4" + string.Concat(Enumerable.Repeat(" 20", 64)) + " 43 4D 49 4F 54" + string.Concat(Enumerable.Repeat(" 20", 91))));
+            WaitFor(() => LogText.Contains("参数24  阀门控制"));
+            Assert.Contains("参数7   APN信息 CMIOT ", LogText);
         }
 
         [Fact]
