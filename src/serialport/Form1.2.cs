@@ -1698,7 +1698,7 @@ namespace serialport
 					}
 					return;
 				}
-				if (text.Length == 50 && text.Substring(0, 2) == "68" && text.Substring(text.Length - 2, 2) == "16")
+				if (text.Length == 50 && text.Substring(0, 2) == "68" && text.Substring(0, 4) != "6851" && text.Substring(text.Length - 2, 2) == "16")
 				{
 					byte checkSum = Verify.GetVerifyFramesSum(TypeConvert.HexStringToByte(text.Substring(0, text.Length - 4)));
 					if (checkSum.ToString("X2") == text.Substring(text.Length - 4, 2))

@@ -118,8 +118,9 @@ namespace serialport.Tests
             WaitFor(() => LogText.Contains("射频卡相关数据应答帧：表地址：100000000025"));
             Assert.Contains("关阀原因：50 吨报警关阀；", LogText);
 
-            // LoRa standard data with the 485 block off and both analog values on.
-            Device.Send(Device.Frame("68 51 00 00 12 34 56 51 12 34 25 01 02 03 04 05 0C 10 00 00 00 00 02 14 78 64"));
+            // LoRa standard data with the 485 block off and one analog value on, as long as a
+            // version reply.
+            Device.Send(Device.Frame("68 51 00 00 12 34 56 51 12 34 25 01 02 03 04 05 08 10 00 00 14 78 64"));
             WaitFor(() => LogText.Contains("LoRa返回标准数据：表地址：000012345651"));
             Assert.Contains("485数据长度：0；", LogText);
 
