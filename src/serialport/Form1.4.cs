@@ -152,6 +152,12 @@ namespace serialport
             Addr = CollectAddr.Text.ToString();
             Code = CollectCode.Text.ToString();
 
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+
             SetInterval dialog = new SetInterval();
             dialog.StartPosition = FormStartPosition.CenterScreen;
             dialog.ShowDialog();
@@ -360,10 +366,22 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            if (txt_num.Text == "")
+            if (txt_num.Text == "" || !double.TryParse(txt_num.Text, out _))
             {
                 MessageBox.Show("请输入表底数！");
                 txt_num.Focus();
+                return;
+            }
+            if (comboBox1.Text != "12" && txt_oldAdress.Text.Length < 12)
+            {
+                MessageBox.Show("请完善旧表地址！");
+                txt_oldAdress.Focus();
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string adessa = this.txt_oldAdress.Text.ToString();
@@ -538,6 +556,12 @@ namespace serialport
                 return;
             }
 
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string adress = CollectAddr.Text.ToString();
 
             // This handler pads the address by meter type itself instead of calling
@@ -622,6 +646,12 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string adress = CollectAddr.Text.ToString();
             if (comboBox1.Text == "12")
             {
@@ -679,6 +709,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string adress = CollectAddr.Text.ToString();
@@ -781,6 +817,17 @@ namespace serialport
         /// </summary>
         private void button27_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             // Addr is padded by meter type and stored before the dialog opens.
             Addr = CollectAddr.Text.ToString();
             if (comboBox1.Text == "12")
@@ -828,6 +875,17 @@ namespace serialport
         /// </summary>
         private void button28_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             // This is the only padding block with a "19" branch; type "19" gets three zeros, the
             // same as "13".
             Addr = CollectAddr.Text.ToString();
@@ -982,6 +1040,12 @@ namespace serialport
                 return;
             }
 
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string adress = CollectAddr.Text.ToString();
             if (comboBox1.Text == "12")
             {
@@ -1035,6 +1099,17 @@ namespace serialport
         /// </summary>
         private void button32_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             // Addr is padded by meter type before the dialog opens.
             Addr = CollectAddr.Text.ToString();
             if (comboBox1.Text == "12")

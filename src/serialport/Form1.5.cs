@@ -17,6 +17,17 @@ namespace serialport
         #region 按钮和复选框事件
         private void button33_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string addr = CollectAddr.Text.ToString();
             if (this.comboBox1.Text == "12")
             {
@@ -43,8 +54,7 @@ namespace serialport
             SetDelay setdelay = new SetDelay();
             setdelay.StartPosition = FormStartPosition.CenterScreen;
             setdelay.ShowDialog();
-            // An empty strCollectorAddr after the dialog closes means nothing is sent. No
-            // open-port check is made before writing in this path.
+            // An empty strCollectorAddr after the dialog closes means nothing is sent.
             if (!string.IsNullOrEmpty(setdelay.strCollectorAddr))
             {
                 string strcollectoraddr = setdelay.strCollectorAddr;
@@ -79,6 +89,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string addr = CollectAddr.Text.ToString();
@@ -156,6 +172,12 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string addr = CollectAddr.Text.ToString();
             if (this.comboBox1.Text == "12")
             {
@@ -210,6 +232,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string time = txtTime.Text.ToString();
@@ -313,14 +341,22 @@ namespace serialport
                 // digits are the decimal values.
                 time = year + month + day + hour + fen + s;
                 string strCollectorAddr = CollectAddr.Text;
-                if (strCollectorAddr.Length < 12)
+                if (this.comboBox1.Text == "12")
                 {
-                    strCollectorAddr = "10" + strCollectorAddr.PadLeft(10, '0');
+                    if (strCollectorAddr.Length < 12)
+                    {
+                        strCollectorAddr = "10" + strCollectorAddr.PadLeft(10, '0');
+                    }
+                    strCollectorAddr = strCollectorAddr.Insert(2, "0000");
                 }
-                // This branch always applies the 12-digit layout and ignores comboBox1. The space
-                // inside "00 00" is harmless because spaces are stripped before the hex
-                // conversion.
-                strCollectorAddr = strCollectorAddr.Insert(2, "00 00");
+                else if (this.comboBox1.Text == "13")
+                {
+                    strCollectorAddr = strCollectorAddr.Insert(2, "000");
+                }
+                else
+                {
+                    strCollectorAddr = strCollectorAddr.Insert(2, "00");
+                }
 
                 string strcollectoraddr = "68 " + strCollectorAddr + " 35 34 1F 00" + time;
                 strcollectoraddr = strcollectoraddr.Replace(" ", "");
@@ -361,6 +397,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string addr = CollectAddr.Text.ToString();
@@ -420,6 +462,17 @@ namespace serialport
 
         private void button39_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             // Addr is a field, not a local. The padded address stays stored on the form after this
             // click.
             Addr = CollectAddr.Text.ToString();
@@ -443,8 +496,8 @@ namespace serialport
             SetSIM setsim = new SetSIM();
             setsim.StartPosition = FormStartPosition.CenterScreen;
             setsim.ShowDialog();
-            // Nothing is sent when the SIM dialog returns no frame. No open-port check is made
-            // here, and rowIndex is not reset on this path.
+            // Nothing is sent when the SIM dialog returns no frame. rowIndex is not reset on this
+            // path.
             if (!string.IsNullOrEmpty(setsim.strCollectorAddr))
             {
                 String strcollectoraddr = setsim.strCollectorAddr;
@@ -471,6 +524,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string addr = CollectAddr.Text.ToString();
@@ -528,6 +587,12 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string addr = CollectAddr.Text.ToString();
             if (this.comboBox1.Text == "12")
             {
@@ -582,6 +647,17 @@ namespace serialport
 
         private void button42_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             // The padded address is stored in the Addr field before the parameter dialog opens.
             Addr = CollectAddr.Text.ToString();
             if (this.comboBox1.Text == "12")
@@ -634,6 +710,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string addr = CollectAddr.Text.ToString();
@@ -741,6 +823,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string addr = CollectAddr.Text.ToString();
@@ -873,6 +961,12 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string addr = CollectAddr.Text.ToString();
             if (this.comboBox1.Text == "12")
             {
@@ -996,6 +1090,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string addr = CollectAddr.Text.ToString();

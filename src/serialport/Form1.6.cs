@@ -137,12 +137,10 @@ namespace serialport
                     k.CreateCell(3).SetCellValue(cell4.ToString());
                     k.CreateCell(4).SetCellValue(cell5.ToString());
                 }
-                // File.Create is outside the try, so a file that cannot be created is not caught
-                // by the catch below and its message is not shown.
-                FileStream l = File.Create(f.FileName.ToString());
+                FileStream l = null;
                 try
                 {
-
+                    l = File.Create(f.FileName.ToString());
                     h.Write(l);
                     
                     l.Seek(0, SeekOrigin.Begin);
@@ -194,7 +192,7 @@ namespace serialport
         {
             if (e.ColumnIndex == 5 && e.RowIndex >= 0)
             {
-                if (MessageBox.Show("确定要删除吗？") == DialogResult.OK)
+                if (MessageBox.Show("确定要删除吗？", "提示", MessageBoxButtons.OKCancel) == DialogResult.OK)
                 {
                     // The grid is unbound before the list changes and then rebound, so it re-reads
                     // meterList rather than showing a stale row count.
@@ -211,6 +209,17 @@ namespace serialport
         /// </summary>
         private void skinButton48_Click(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             string str = CollectAddr.Text.ToString();
             // Pads the address to 16 hex digits (8 bytes). For "12", a short input such as "12345"
             // becomes "10" + "0000012345", and inserting "0000" after the first two digits gives
@@ -288,6 +297,12 @@ namespace serialport
             if (btnOpenCom.Text == "打开端口")
             {
                 MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
                 return;
             }
             string str = CollectAddr.Text.ToString();
@@ -634,7 +649,7 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            if (txt_num.Text == "")
+            if (txt_num.Text == "" || !double.TryParse(txt_num.Text, out _))
             {
                 MessageBox.Show("请输入表底数！");
                 txt_num.Focus();
@@ -694,6 +709,17 @@ namespace serialport
 
         private void button10_Click_2(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+            if (comboBox1.Text != "12" && CollectAddr.Text.Length < 12)
+            {
+                MessageBox.Show("请完善终端地址！");
+                CollectAddr.Focus();
+                return;
+            }
             // Stores the padded address in the Addr field, using the same 16-digit rule as
             // skinButton48_Click.
             Addr = CollectAddr.Text.ToString();
@@ -846,6 +872,11 @@ namespace serialport
         /// </summary>
         private void button7_Click_1(object sender, EventArgs e)//设置采样系统
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
             string String = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
             String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
@@ -871,6 +902,11 @@ namespace serialport
         /// </summary>
         private void button8_Click_1(object sender, EventArgs e)//设置上传频率
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
             string String = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
             Addr = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
@@ -900,11 +936,11 @@ namespace serialport
             }
             else
             {
-                // For other protocols, 22 to 24 are sent as the typed text, and 1 to 21 are sent
+                // For other protocols, 22 to 24 are sent as their digits, and 1 to 21 are sent
                 // as 21 minus the value in two digits, for example 3 becomes "18".
                 if (Conversion.ToInt32(Base2text.Text.ToString(), 0) > 21)
                 {
-                    str2 = Base2text.Text.ToString();
+                    str2 = Conversion.ToInt32(Base2text.Text.ToString(), 0).ToString();
                 }
                 else
                 {
@@ -929,9 +965,9 @@ namespace serialport
                     dic.Add("19", "02");
                     dic.Add("20", "01");
                     dic.Add("21", "00");
-                    // The keys are unpadded numbers, so the text must match them exactly, for
-                    // example "5" and not "05".
-                    str2 = dic[Base2text.Text.ToString()];
+                    // The keys are unpadded numbers, so the text is looked up as its number, "05"
+                    // as "5".
+                    str2 = dic[Conversion.ToInt32(Base2text.Text.ToString(), 0).ToString()];
                 }
             }
 
@@ -963,6 +999,11 @@ namespace serialport
         /// </summary>
         private void button9_Click_1(object sender, EventArgs e)//设置IP和端口
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
             string p = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
             Addr = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), p, comboBox3.Text.ToString());

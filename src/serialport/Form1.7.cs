@@ -130,11 +130,11 @@ namespace serialport
             {
                 strMeteraddr = strDataA.Substring(2 + 0, 2) + strDataA.Substring(2 + 5, 11);
             }
-            else if (comboBox1.Text == "14")
+            else if (MeteraddrLen == "14")
             {
                 strMeteraddr = strDataA.Substring(2 + 0, 2) + strDataA.Substring(2 + 4, 12);
             }
-            else if (comboBox1.Text == "16")
+            else if (MeteraddrLen == "16")
             {
                 strMeteraddr = strDataA.Substring(2 + 0, 2) + strDataA.Substring(2 + 2, 14);
             }
@@ -218,7 +218,7 @@ namespace serialport
                 return;
             }
             int dz = 0;
-            if (int.TryParse(txtDuZhuan.Text, out dz) == false)
+            if (int.TryParse(txtDuZhuan.Text, out dz) == false || dz < 0)
             {
                 MessageBox.Show("堵转阈值不合法！");
                 txtDuZhuan.Focus();
@@ -389,6 +389,17 @@ namespace serialport
                 return;
             }
 
+            if (File.Exists(this.textBox2.Text) && !IsTextFile(textBox2.Text))
+            {
+                this.byteData = File.ReadAllBytes(textBox2.Text);
+            }
+            else
+            {
+                MessageBox.Show("请选择升级文件！", "提示");
+                this.textBox2.Focus();
+                return;
+            }
+
             // Clicking the port button twice closes the port and reopens it, so the new 4800 baud
             // rate takes effect before the upgrade frames go out.
             baudRate = 4800;
@@ -407,26 +418,7 @@ namespace serialport
                 // example, 0x68 becomes 0x12 and 0x16 becomes 0xC0.
                 frames2[i] = (byte)((int)frames2[i] + 0xAA);
             }
-            // The configuration frame is sent before the file is checked, so it still goes out
-            // when no file is selected.
             this.sendStrNoCheck(TypeConvert.ByteToHexString(frames2), "发送升级配置");
-
-
-            if (File.Exists(this.textBox2.Text))
-            {
-                // If the file holds no zero byte, byteData keeps whatever it held before this
-                // click.
-                if (!IsTextFile(textBox2.Text))
-                {
-                    this.byteData = File.ReadAllBytes(textBox2.Text);
-                }
-            }
-            else
-            {
-                MessageBox.Show("请选择升级文件！", "提示");
-                this.textBox2.Focus();
-                return;
-            }
 
             // This is the block count at 512 bytes per block, rounded up. For example, a 1300-byte
             // file gives 2 full blocks plus 1 partial, so 3.
@@ -518,8 +510,14 @@ namespace serialport
 
         private void button22_Click_2(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+
             //离散周期值范围应为8—24：
-            if (Convert.ToInt32(textBox3.Text.ToString()) < 8 || Convert.ToInt32(textBox3.Text.ToString()) > 24)
+            if (!int.TryParse(textBox3.Text.ToString(), out int period) || period < 8 || period > 24)
             {
                 MessageBox.Show("离散周期值范围应为8—24范围！", "提示");
                 return;
@@ -538,6 +536,12 @@ namespace serialport
 
         private void button23_Click_1(object sender, EventArgs e)
         {
+            if (btnOpenCom.Text == "打开端口")
+            {
+                MessageBox.Show("请先打开串口！", "提示");
+                return;
+            }
+
             string address = CollectAddr.Text.ToString();
             Analysis analyse = new Analysis();
             address = analyse.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());

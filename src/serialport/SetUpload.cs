@@ -38,8 +38,9 @@ namespace serialport
                 MessageBox.Show("上传频率不能大于24！");
                 return;
             }
-            // 22 to 24 go as typed; 1 to 21 go as 21 minus the hours in two digits, 3 as "18".
-            string frame = "68" + Form1.Addr + "D7D6D5D4D3" + (value > 21 ? hours : (21 - value).ToString("00"));
+            // 22 to 24 go as their digits; 1 to 21 go as 21 minus the hours in two digits, 3 as
+            // "18".
+            string frame = "68" + Form1.Addr + "D7D6D5D4D3" + (value > 21 ? value.ToString() : (21 - value).ToString("00"));
             strCollectorAddr = frame + Verify.GetVerifyFramesSum(TypeConvert.HexStringToByte(frame)).ToString("X2") + "16";
             Close();
         }

@@ -94,6 +94,10 @@ namespace serialport.Tests
             Assert.Equal("上传频率不能大于24！", ClickAndAnswer("button8"));
             Device.Silent();
 
+            OnUi(() => Get<TextBox>("Base2text").Text = "03");
+            Click("button8");
+            Device.Expect(Device.Frame("68 " + Address + " D7 D6 D5 D4 D3 18"));
+
             OnUi(() =>
             {
                 Get<ComboBox>("comboBox3").Text = "哈尔滨协议";
@@ -106,12 +110,32 @@ namespace serialport.Tests
         }
 
         [Fact]
+        public void SoftwareVersionIsReadOrAnAddressTooShortForItsLengthRefused()
+        {
+            Meter("12345");
+            Click("button21");
+            Device.Expect(Device.Frame("68 " + Address + " 09 88 87 86 85"));
+
+            OnUi(() =>
+            {
+                Get<ComboBox>("comboBox1").Text = "13";
+                Get<TextBox>("CollectAddr").Text = "1";
+            });
+            Assert.Equal("请完善终端地址！", ClickAndAnswer("button21"));
+            Device.Silent();
+        }
+
+        [Fact]
         public void PlatformSwitchSendsTheChosenPlatformsCode()
         {
             Meter("12345");
             OnUi(() => Get<ComboBox>("cmb_text").Text = "正式平台");
             Click("button10");
             Device.Expect(Device.Frame("68 " + Address + " 97 96 95 94 93 88"));
+
+            OnUi(() => Get<ComboBox>("comboBox1").Text = "14");
+            Assert.Equal("请完善终端地址！", ClickAndAnswer("button10"));
+            Device.Silent();
         }
 
         [Fact]
@@ -123,6 +147,10 @@ namespace serialport.Tests
             Device.Expect(Device.Frame("68 " + Address + " C2 05 18 10 19 18"));
 
             OnUi(() => Get<TextBox>("textBox3").Text = "7");
+            Assert.Equal("离散周期值范围应为8—24范围！", ClickAndAnswer("button22"));
+            Device.Silent();
+
+            OnUi(() => Get<TextBox>("textBox3").Text = "");
             Assert.Equal("离散周期值范围应为8—24范围！", ClickAndAnswer("button22"));
             Device.Silent();
 
@@ -166,6 +194,9 @@ namespace serialport.Tests
             });
             Click("btnFastInput");
             Assert.Equal("12345", OnUi(() => Get<TextBox>("txt_oldAdress").Text));
+            Assert.Equal("请输入表底数！", ClickAndAnswer("button2"));
+            Device.Silent();
+            OnUi(() => Get<TextBox>("txt_num").Text = "12a");
             Assert.Equal("请输入表底数！", ClickAndAnswer("button2"));
             Device.Silent();
 

@@ -98,6 +98,20 @@ namespace serialport.Tests
         }
 
         [Fact]
+        public void SettingsRefuseAClosedPort()
+        {
+            Meter("12345");
+            Port(false);
+
+            // 设置采样系数, 上传频率, IP和端口, 上传平台地址切换, 设置/读取离散周期.
+            foreach (string button in new[] { "button7", "button8", "button9", "button10", "button22", "button23" })
+            {
+                Assert.Equal("请先打开串口！", ClickAndAnswer(button));
+            }
+            Assert.False(OnUi(() => MainForm.comport.IsOpen));
+        }
+
+        [Fact]
         public void CommandsRefuseAClosedPort()
         {
             Meter("12345");
