@@ -136,9 +136,12 @@ namespace serialport.Tests
             Meter("12345");
             Port(false);
 
-            // 软件版本号读取 and 上传次数重置 test the caption the port button has while closed.
-            Assert.Equal("请先打开串口！", ClickAndAnswer("button15"));
-            Assert.Equal("请先打开串口！", ClickAndAnswer("button4"));
+            // 软件版本号读取 and 上传次数重置 test the caption the port button has while closed, as do
+            // 设置采样系数, 上传频率, IP和端口, 上传平台地址切换 and 设置/读取离散周期.
+            foreach (string button in new[] { "button15", "button4", "button7", "button8", "button9", "button10", "button22", "button23" })
+            {
+                Assert.Equal("请先打开串口！", ClickAndAnswer(button));
+            }
             Assert.False(OnUi(() => MainForm.comport.IsOpen));
         }
     }
