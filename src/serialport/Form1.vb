@@ -459,8 +459,8 @@ Namespace SerialPort
 
         Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
             Dim time1 As String
-            Dim hm As timer1
-            hm = New timer1
+            Dim hm As ClockTime
+            hm = New ClockTime
 
             '调用类的实例化
             time1 = "初始时间： 24小时制  " + hm.To24String() + "12小时制  " + hm.To12String()

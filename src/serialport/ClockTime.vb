@@ -1,5 +1,5 @@
 Namespace SerialPort
-Public Class timer1
+Public Class ClockTime
 
     Private hour As Integer
     Private minute As Integer
@@ -24,17 +24,13 @@ Public Class timer1
         End If
     End Sub
     Function To24String() As String
-        Dim temp As String
-        temp = String.Format("{0:D2}:{1:D2}:{2:D2}", hour, minute, second)
-        Return temp
+        Return String.Format("{0:D2}:{1:D2}:{2:D2}", hour, minute, second)
     End Function
     Function To12String() As String
-        Dim temp As String
         Dim th As Integer
         ' Hours 0 and 12 both show 12, so 00:30 and 12:30 read alike; hour 15 shows 03.
         th = CInt(IIf(hour = 12 Or hour = 0, 12, hour Mod 12))
-        temp = String.Format("{0:D2}:{1:D2}:{2:D2}", th, minute, second)
-        Return temp
+        Return String.Format("{0:D2}:{1:D2}:{2:D2}", th, minute, second)
     End Function
 
     Sub New()
