@@ -43,7 +43,7 @@ Namespace SerialPort
            
         End Sub
 
-        Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led5.Click
+        Private Sub BT_Led5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led5.Click
             Me.SerialPortCom1.Write("FA 0b FD")
         End Sub
 
@@ -52,40 +52,40 @@ Namespace SerialPort
         ''' Command map: LED0–LED4 send 1–5, LED6 and LED7 send 7 and 8, motor forward 9, reverse
         ''' 10, 5r/s 11, 20r/s 12, relay close 13, open 14, buzzer on 15, off 16, motor stop 17.
         ''' </summary>
-        Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led0.Click
+        Private Sub BT_Led0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led0.Click
             ' Each command is one character below 128, which SerialPort.Write sends as a single
             ' byte under the default ASCII encoding. The port must be open first; Write on a
             ' closed port throws InvalidOperationException.
             Me.SerialPortCom1.Write(Chr(1))
         End Sub
 
-        Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led1.Click
+        Private Sub BT_Led1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led1.Click
             Me.SerialPortCom1.Write(Chr(2))
 
 
         End Sub
-        Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led2.Click
+        Private Sub BT_Led2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led2.Click
             Me.SerialPortCom1.Write(Chr(3))
 
         End Sub
-        Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led3.Click
+        Private Sub BT_Led3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led3.Click
             Me.SerialPortCom1.Write(Chr(4))
 
 
         End Sub
 
-        Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led4.Click
+        Private Sub BT_Led4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led4.Click
             Me.SerialPortCom1.Write(Chr(5))
 
         End Sub
 
-        Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led6.Click
+        Private Sub BT_Led6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led6.Click
             Me.SerialPortCom1.Write(Chr(7))
 
         End Sub
 
 
-        Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led7.Click
+        Private Sub BT_Led7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Led7.Click
             Me.SerialPortCom1.Write(Chr(8))
 
         End Sub
@@ -93,40 +93,40 @@ Namespace SerialPort
         '第一排继电控制
 
 
-        Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Relay_DK.Click
+        Private Sub BT_Relay_DK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Relay_DK.Click
             Me.SerialPortCom1.Write(Chr(14))
         End Sub
 
 
         '第二排电机控制
-        Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_Z.Click
+        Private Sub BT_Motor_Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_Z.Click
             Me.SerialPortCom1.Write(Chr(9))
         End Sub
 
 
-        Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_F.Click
+        Private Sub BT_Motor_F_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_F.Click
             Me.SerialPortCom1.Write(Chr(10))
         End Sub
 
 
-        Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_20r.Click
+        Private Sub BT_Motor_20r_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_20r.Click
             ' The 20r/s button sends 12 and the 5r/s button sends 11, so the codes do not follow
             ' the button order.
             Me.SerialPortCom1.Write(Chr(12))
         End Sub
-        Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_5r.Click
+        Private Sub BT_Motor_5r_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_5r.Click
             Me.SerialPortCom1.Write(Chr(11))
         End Sub
         '第三排蜂鸣器控制
 
 
-        Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Buzzer_CM.Click
+        Private Sub BT_Buzzer_CM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Buzzer_CM.Click
             Me.SerialPortCom1.Write(Chr(15))
         End Sub
-        Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Buzzer_GB.Click
+        Private Sub BT_Buzzer_GB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Buzzer_GB.Click
             Me.SerialPortCom1.Write(Chr(16))
         End Sub
-        Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Relay_XH.Click
+        Private Sub BT_Relay_XH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Relay_XH.Click
             '第四排继电器
 
             Me.SerialPortCom1.Write(Chr(13))
@@ -139,7 +139,7 @@ Namespace SerialPort
 
         End Sub
 
-        Private Sub Label5_ParentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LB_WDJC.ParentChanged
+        Private Sub LB_WDJC_ParentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LB_WDJC.ParentChanged
 
         End Sub
 
@@ -254,7 +254,7 @@ Namespace SerialPort
 
         End Sub
 
-        Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_Stop.Click
+        Private Sub BT_Motor_Stop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Motor_Stop.Click
             Me.SerialPortCom1.Write(Chr(17))
 
         End Sub
@@ -303,7 +303,7 @@ Namespace SerialPort
             Button9.Visible = False
         End Sub
 
-        Private Sub Button6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
             '当前窗口断开连接
             If SerialPortCom1.IsOpen Then
                 SerialPortCom1.Close()
@@ -322,7 +322,7 @@ Namespace SerialPort
             Me.Hide()
         End Sub
 
-        Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
             '当前窗口断开连接
             If SerialPortCom1.IsOpen Then
                 SerialPortCom1.Close()
@@ -344,7 +344,7 @@ Namespace SerialPort
         ''' Each screen button closes the port before switching, so this form no longer holds it
         ''' while the other screen is shown.
         ''' </summary>
-        Private Sub Button4_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
             '当前窗口断开连接
             If SerialPortCom1.IsOpen Then
                 SerialPortCom1.Close()
@@ -365,7 +365,7 @@ Namespace SerialPort
             Me.Hide()
         End Sub
 
-        Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
             '当前窗口断开连接
             If SerialPortCom1.IsOpen Then
                 SerialPortCom1.Close()
@@ -384,7 +384,7 @@ Namespace SerialPort
             Me.Hide()
         End Sub
 
-        Private Sub Button8_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
             Form7.Show()
             Me.Hide()
         End Sub
@@ -400,7 +400,7 @@ Namespace SerialPort
             TextBox1.Text = Now
         End Sub
 
-        Private Sub Button9_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
             TextBox1.Visible = True
             Timer1.Enabled = True
         End Sub
@@ -457,7 +457,7 @@ Namespace SerialPort
 
         End Sub
 
-        Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
             Dim time1 As String
             Dim hm As ClockTime
             hm = New ClockTime
