@@ -13,12 +13,12 @@ Partial Public Class Form3
     ''' </summary>
     Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         Button22.Text = "直流DC输入"
-        Button22.ForeColor() = Color.Black
+        Button22.ForeColor = Color.Black
         Button23.Visible = False
         ' If the port cannot be opened, the status bar says so and the handler ends before the
         ' check boxes are cleared or anything is sent.
         If SerialPort1.IsOpen Then
-            StatusBar1.Text = ("当前设备连接成功!系统控制处于正常状态！")
+            StatusBar1.Text = "当前设备连接成功!系统控制处于正常状态！"
 
         Else
             Try
@@ -305,7 +305,7 @@ Partial Public Class Form3
         ' number compares as 0.
         If Val(TextBox1.Text) > 36 Then
             MsgBox("数据输入错，应低于36V ,请重新输入！", MsgBoxStyle.OkOnly, "提示")
-            Button22.ForeColor() = Color.Black
+            Button22.ForeColor = Color.Black
             Button22.Text = "直流DC输入"
             Button23.Visible = False
             ' The rejected value sends nothing; the cleared text would read as 0 in the checks
@@ -317,12 +317,12 @@ Partial Public Class Form3
             '直流1
             Dim msgtosent1 As String = "FBF6FC"
             Dim buffer1(0 To (Len(msgtosent1) \ 2) - 1) As Byte
-            Dim stringlen1 As Integer
+            Dim iPos As Integer
             ' Each pair of hex digits becomes one byte, so "FB16FC" gives &HFB, &H16, &HFC. Every
             ' frame here is three bytes: FB, the code, then FC.
-            For stringlen1 = 1 To Len(msgtosent1) Step 2
-                buffer1(CInt((stringlen1 - 1) / 2)) = CByte(Val("&H" & Mid$(msgtosent1, stringlen1, 2)))
-            Next stringlen1
+            For iPos = 1 To Len(msgtosent1) Step 2
+                buffer1(CInt((iPos - 1) / 2)) = CByte(Val("&H" & Mid$(msgtosent1, iPos, 2)))
+            Next iPos
             ' The same frame is written twice in a row, and no reply is read between the writes.
             SerialPort1.Write(buffer1, 0, buffer1.Length())
 
@@ -333,10 +333,10 @@ Partial Public Class Form3
             '直流1
             Dim msgtosent1 As String = "FB16FC"
             Dim buffer1(0 To (Len(msgtosent1) \ 2) - 1) As Byte
-            Dim stringlen1 As Integer
-            For stringlen1 = 1 To Len(msgtosent1) Step 2
-                buffer1(CInt((stringlen1 - 1) / 2)) = CByte(Val("&H" & Mid$(msgtosent1, stringlen1, 2)))
-            Next stringlen1
+            Dim iPos As Integer
+            For iPos = 1 To Len(msgtosent1) Step 2
+                buffer1(CInt((iPos - 1) / 2)) = CByte(Val("&H" & Mid$(msgtosent1, iPos, 2)))
+            Next iPos
             SerialPort1.Write(buffer1, 0, buffer1.Length())
 
             SerialPort1.Write(buffer1, 0, buffer1.Length())
@@ -345,10 +345,10 @@ Partial Public Class Form3
             '直流1
             Dim msgtosent1 As String = "FB" & Trim(CMD1(CInt(280 - (Val(TextBox1.Text) * 10)))) & "FC"
             Dim buffer1(0 To (Len(msgtosent1) \ 2) - 1) As Byte
-            Dim stringlen1 As Integer
-            For stringlen1 = 1 To Len(msgtosent1) Step 2
-                buffer1(CInt((stringlen1 - 1) / 2)) = CByte(Val("&H" & Mid$(msgtosent1, stringlen1, 2)))
-            Next stringlen1
+            Dim iPos As Integer
+            For iPos = 1 To Len(msgtosent1) Step 2
+                buffer1(CInt((iPos - 1) / 2)) = CByte(Val("&H" & Mid$(msgtosent1, iPos, 2)))
+            Next iPos
             SerialPort1.Write(buffer1, 0, buffer1.Length())
 
             SerialPort1.Write(buffer1, 0, buffer1.Length())
