@@ -154,14 +154,14 @@ Public Class frmMain
         ' Only combo boxes placed directly in GroupBox3 are affected. The delay text boxes are
         ' toggled separately by the callers.
         For Each c As Control In GroupBox3.Controls
-            If TypeOf (c) Is ComboBox Then
+            If TypeOf c Is ComboBox Then
                 c.Enabled = True
             End If
         Next
     End Sub
     Private Sub Disable_All_Comboboxes()
         For Each c As Control In GroupBox3.Controls
-            If TypeOf (c) Is ComboBox Then
+            If TypeOf c Is ComboBox Then
                 c.Enabled = False
             End If
         Next
