@@ -36,17 +36,17 @@ namespace serialport
 				{
 					this.CollectAddr.Focus();
 					this.CollectAddr.SelectAll();
-					string receiveCommand;
-					string sendCommand;
+					string firstValveState;
+					string secondValveState;
 					if (this.radioButton3.Checked)
 					{
-						receiveCommand = "2";
-						sendCommand = "1";
+						firstValveState = "2";
+						secondValveState = "1";
 					}
 					else
 					{
-						receiveCommand = "1";
-						sendCommand = "2";
+						firstValveState = "1";
+						secondValveState = "2";
 					}
 					// A 23-byte reply is the one used by the commissioning sequence. Its three
 					// steps are tracked by checkBox3, checkBox4 and checkBox5.
@@ -72,14 +72,14 @@ namespace serialport
 								// The 1 s pause blocks the UI thread before the next command is
 								// sent to the meter.
 								Thread.Sleep(1000);
-								this.sendCommand(receiveCommand);
+								this.sendCommand(firstValveState);
 							}
 							else if (errorText == "" && this.checkBox3.Checked && this.checkBox4.Checked && !this.checkBox5.Checked)
 							{
 								this.checkBox5.Checked = true;
 								this.checkBox5.BackColor = Color.Green;
 								Thread.Sleep(1000);
-								this.sendCommand(sendCommand);
+								this.sendCommand(secondValveState);
 							}
 							else if (this.checkBox3.Checked && this.checkBox4.Checked && this.checkBox5.Checked)
 							{
@@ -133,8 +133,8 @@ namespace serialport
 						{
 							packageCount++;
 						}
-						// The progress bar maximum is the package count plus 2, so the bar does
-						// not show full until the verify step is reached.
+						// The package count plus 2 is the bar's maximum (see button22_Click_1),
+						// so the bar shows full once the verify frame is sent.
 						this.StartProgressBar(this.progressBar1, packageCount + 2);
 						this.timerReceived.Enabled = false;
 						return;
@@ -289,7 +289,7 @@ namespace serialport
 					string totalText = Convert.ToString(Convert.ToDecimal(total));
 					// The padded binary string puts the most significant bit first, so index 0 is
 					// bit 7 and index 7 is bit 0.
-					string statusBits = Convert.ToString(Convert.ToString(Convert.ToInt32(text.Substring(38, 2), 16), 2)).PadLeft(8, '0');
+					string statusBits = Convert.ToString(Convert.ToInt32(text.Substring(38, 2), 16), 2).PadLeft(8, '0');
 					string statusText = "";
 					this.MeterErrorCode.Text = "";
 					if (statusBits.Substring(0, 1) == "0")
@@ -1008,7 +1008,7 @@ namespace serialport
 					else
 					{
 						history = history + "历史数据日期：20" + text.Substring(24, 2) + "年" + text.Substring(26, 2) + "月" + text.Substring(28, 2) + "日\r\n";
-						history += string.Format("冻结当前累计量：{0}\r\n", Convert.ToDecimal(Convert.ToDecimal(text.Substring(30, 8)) / divisor));
+						history += string.Format("冻结当前累计量：{0}\r\n", Convert.ToDecimal(text.Substring(30, 8)) / divisor);
 						// There are 24 hourly readings of 8 characters each, starting at offset
 						// 38. The frame must hold at least 38 + 192 characters or Substring
 						// throws.
@@ -1016,7 +1016,7 @@ namespace serialport
 						{
 							string reading = text.Substring(38 + 8 * i, 8);
 							history = history + "数据" + (i + 1).ToString() + " 时间：" + i.ToString() + "点  ";
-							history = history + "表读数：" + Convert.ToDecimal(Convert.ToDecimal(reading) / divisor).ToString();
+							history = history + "表读数：" + (Convert.ToDecimal(reading) / divisor).ToString();
 							history += "\r\n";
 						}
 					}
@@ -1814,31 +1814,31 @@ namespace serialport
 					{
 						string rs485Len = Convert.ToInt32(text.Substring(34, 2), 16).ToString();
 						string rs485Data = text.Substring(36, Convert.ToInt16(rs485Len) * 2);
-						rs485Text = Convert.ToString("开；485数据：" + rs485Data + "；");
+						rs485Text = "开；485数据：" + rs485Data + "；";
 						pos += Convert.ToInt32(text.Substring(34, 2), 16) * 2;
 					}
 					else
 					{
-						rs485Text = Convert.ToString("关");
+						rs485Text = "关";
 						pos -= 2;
 					}
 					if (switchBits.Substring(3, 1) == "1")
 					{
-						analog1Text = Convert.ToString("开；模拟量一：" + Convert.ToInt32(text.Substring(pos, 6), 16).ToString());
+						analog1Text = "开；模拟量一：" + Convert.ToInt32(text.Substring(pos, 6), 16).ToString();
 						pos += 6;
 					}
 					else
 					{
-						analog1Text = Convert.ToString("关");
+						analog1Text = "关";
 					}
 					if (switchBits.Substring(2, 1) == "1")
 					{
-						analog2Text = Convert.ToString("开；模拟量二：" + Convert.ToInt32(text.Substring(pos, 6), 16).ToString());
+						analog2Text = "开；模拟量二：" + Convert.ToInt32(text.Substring(pos, 6), 16).ToString();
 						pos += 6;
 					}
 					else
 					{
-						analog2Text = Convert.ToString("关");
+						analog2Text = "关";
 					}
 					if (switchBits.Substring(1, 1) == "1")
 					{
@@ -1913,7 +1913,7 @@ namespace serialport
 					}
 					else
 					{
-						switch1Text = Convert.ToString("关");
+						switch1Text = "关";
 					}
 					if (switchBits.Substring(0, 1) == "1")
 					{
@@ -1985,7 +1985,7 @@ namespace serialport
 					}
 					else
 					{
-						switch2Text = Convert.ToString("关");
+						switch2Text = "关";
 					}
 					string lenHex = text.Substring(34, 2);
 					string rs485Length = switchBits.Substring(4, 1) == "1" ? Convert.ToInt32(lenHex, 16).ToString() : "0";
