@@ -103,9 +103,9 @@ namespace serialport
                 }
 
 
-                DataRow rresh = dtTemp.NewRow();
-                rresh.ItemArray = new object[] { meterAddr, imei, cimi };
-                dtTemp.Rows.Add(rresh);
+                DataRow tempRow = dtTemp.NewRow();
+                tempRow.ItemArray = new object[] { meterAddr, imei, cimi };
+                dtTemp.Rows.Add(tempRow);
                 #region 在界面中显示出来
 
                 int rowIndex = dgv_MetersInfo.Rows.Add();
@@ -689,13 +689,13 @@ namespace serialport
                 return;
             }
 
-            SetBackup setcollectorTime = new SetBackup();
-            setcollectorTime.StartPosition = FormStartPosition.CenterScreen;
-            setcollectorTime.ShowDialog();
-            setcollectorTime.Owner = this;
-            if (!String.IsNullOrEmpty(setcollectorTime.strCollectorAddr))
+            SetBackup setbackup = new SetBackup();
+            setbackup.StartPosition = FormStartPosition.CenterScreen;
+            setbackup.ShowDialog();
+            setbackup.Owner = this;
+            if (!String.IsNullOrEmpty(setbackup.strCollectorAddr))
             {
-                string str = setcollectorTime.strCollectorAddr;
+                string str = setbackup.strCollectorAddr;
                 str = txt_code.Text.ToString() + str;
                 byte[] buffer = TypeConvert.HexStringToByte(str);
                 comport.Write(buffer, 0, buffer.Length);
@@ -706,7 +706,7 @@ namespace serialport
                 timerReceived.Enabled = true;
                 sendTime = DateTime.Now;
             }
-            setcollectorTime.Dispose();
+            setbackup.Dispose();
         }
         /// <summary>
         /// 清除备份数据命令

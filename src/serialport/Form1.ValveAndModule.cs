@@ -384,28 +384,28 @@ namespace serialport
                 CollectAddr.Focus();
                 return;
             }
-            string adessa = this.txt_oldAdress.Text.ToString();
+            string oldAdress = this.txt_oldAdress.Text.ToString();
             // For meter type "12", an address shorter than 12 characters becomes "10" plus the
             // address left-padded to 10 digits. Then "0000" goes in after the first two
             // characters; for example, "12345" becomes "100000012345" and then "1000000000012345".
             if (comboBox1.Text == "12")
             {
-                if (adessa.Length < 12)
+                if (oldAdress.Length < 12)
                 {
-                    adessa = "10" + adessa.PadLeft(10, '0');
+                    oldAdress = "10" + oldAdress.PadLeft(10, '0');
                 }
-                adessa = adessa.Insert(2, "0000");
+                oldAdress = oldAdress.Insert(2, "0000");
             }
             else if (comboBox1.Text == "13")
             {
                 // For type "13", three zeros are inserted after the first two characters, with no
                 // length padding.
-                adessa = adessa.Insert(2, "000");
+                oldAdress = oldAdress.Insert(2, "000");
             }
             else
             {
                 // Any other type gets "00" inserted after the first two characters.
-                adessa = adessa.Insert(2, "00");
+                oldAdress = oldAdress.Insert(2, "00");
             }
             // The new address in CollectAddr goes through the same type rules as the old address
             // above.
@@ -469,7 +469,7 @@ namespace serialport
 
             // The layout is 68, the old address, 531A0B7400, the new address, the reading, then
             // the zero tail.
-            string sendStr = "68" + adessa + "531A0B7400" + adress + n1 + endStr;
+            string sendStr = "68" + oldAdress + "531A0B7400" + adress + n1 + endStr;
 
 
             // This frame is built without spaces, so it skips the Replace step the other handlers
