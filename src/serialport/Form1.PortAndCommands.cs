@@ -112,18 +112,18 @@ namespace serialport
             f.FileName = "保存表地址和IMEI" + DateTime.Now.ToString("yyyy-MM-dd");
             if (f.ShowDialog() == DialogResult.OK && f.FileName != "")
             {
-                HSSFWorkbook h = new HSSFWorkbook();
-                ISheet i = h.CreateSheet("Sheet1");
-                IRow s = i.CreateRow(0);
-                s.CreateCell(0).SetCellValue("表地址");
-                s.CreateCell(1).SetCellValue("IMEI");
-				s.CreateCell(2).SetCellValue("CIMI");
-                s.CreateCell(3).SetCellValue("ICCID");
-                s.CreateCell(4).SetCellValue("CSQ");
+                HSSFWorkbook workbook = new HSSFWorkbook();
+                ISheet sheet = workbook.CreateSheet("Sheet1");
+                IRow headerRow = sheet.CreateRow(0);
+                headerRow.CreateCell(0).SetCellValue("表地址");
+                headerRow.CreateCell(1).SetCellValue("IMEI");
+				headerRow.CreateCell(2).SetCellValue("CIMI");
+                headerRow.CreateCell(3).SetCellValue("ICCID");
+                headerRow.CreateCell(4).SetCellValue("CSQ");
                 for (int j = 0; j < dgv_MetersInfo.Rows.Count; j++)
                 {
                     // Row 0 holds the headers, so grid row j goes to sheet row j + 1.
-                    IRow k = i.CreateRow(j + 1);
+                    IRow row = sheet.CreateRow(j + 1);
                     // An empty cell becomes an empty string, so ToString below does not fail on a
                     // blank field.
                     var cell1 = dgv_MetersInfo.Rows[j].Cells[0].Value == null ? "" : dgv_MetersInfo.Rows[j].Cells[0].Value;
@@ -131,19 +131,19 @@ namespace serialport
                     var cell3 = dgv_MetersInfo.Rows[j].Cells[2].Value == null ? "" : dgv_MetersInfo.Rows[j].Cells[2].Value;
                     var cell4 = dgv_MetersInfo.Rows[j].Cells[3].Value == null ? "" : dgv_MetersInfo.Rows[j].Cells[3].Value;
                     var cell5 = dgv_MetersInfo.Rows[j].Cells[4].Value == null ? "" : dgv_MetersInfo.Rows[j].Cells[4].Value;
-                    k.CreateCell(0).SetCellValue(cell1.ToString());
-                    k.CreateCell(1).SetCellValue(cell2.ToString());
-					k.CreateCell(2).SetCellValue(cell3.ToString());
-                    k.CreateCell(3).SetCellValue(cell4.ToString());
-                    k.CreateCell(4).SetCellValue(cell5.ToString());
+                    row.CreateCell(0).SetCellValue(cell1.ToString());
+                    row.CreateCell(1).SetCellValue(cell2.ToString());
+					row.CreateCell(2).SetCellValue(cell3.ToString());
+                    row.CreateCell(3).SetCellValue(cell4.ToString());
+                    row.CreateCell(4).SetCellValue(cell5.ToString());
                 }
-                FileStream l = null;
+                FileStream stream = null;
                 try
                 {
-                    l = File.Create(f.FileName.ToString());
-                    h.Write(l);
+                    stream = File.Create(f.FileName.ToString());
+                    workbook.Write(stream);
                     
-                    l.Seek(0, SeekOrigin.Begin);
+                    stream.Seek(0, SeekOrigin.Begin);
                     MessageBox.Show("导出成功");
                 }
                 catch
@@ -154,9 +154,9 @@ namespace serialport
                 {
                     // The stream is closed on both success and failure so the file handle is
                     // released.
-                    if (l != null)
+                    if (stream != null)
                     {
-                        l.Close();
+                        stream.Close();
                     }
                 }
             }
@@ -479,14 +479,14 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
             // AddressTranslation turns the address, its code and the protocol chosen in comboBox3
             // into the address field of the frame.
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
             // Unlike the sendStr handlers, this one appends the checksum and the 16 terminator
             // inline.
-            string FramesStr = "68 " + String + " 06 07 08 09 00 88";
+            string FramesStr = "68 " + address + " 06 07 08 09 00 88";
             FramesStr = FramesStr.Replace(" ", "");
             byte[] Frames = TypeConvert.HexStringToByte(FramesStr);
             //计算帧内容字节和
@@ -517,10 +517,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68 " + String + " 97 96 95 94 93 FF";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68 " + address + " 97 96 95 94 93 FF";
             string text = "发送  上传平台地址读取帧成功！";
             // sendStr finishes and sends the frame built here.
             sendStr(str, text);
@@ -532,10 +532,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68 " + String + " D7 D6 D5 D4 D3 FF";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68 " + address + " D7 D6 D5 D4 D3 FF";
             string text = "发送  上传频率读取帧成功！";
             sendStr(str, text);
         }
@@ -550,10 +550,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68 " + String + " 49 48 47 46 45 ";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68 " + address + " 49 48 47 46 45 ";
             string text = "发送  模组版本号读取帧！";
             sendStr(str, text);
         }
@@ -587,10 +587,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68 " + String + "43 4D 43 4E 42";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68 " + address + "43 4D 43 4E 42";
             string text = "发送  模组IP和端口读取帧！";
             sendStr(str, text);
         }
@@ -602,10 +602,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68" + String + "36 35 2F 00";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68" + address + "36 35 2F 00";
             string text = "发送  时间读取帧！";
             sendStr(str, text);
         }
@@ -617,10 +617,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68" + String + "A196959493FF";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68" + address + "A196959493FF";
             string text = "发送  模块采样系数！";
             sendStr(str, text);
         }
@@ -632,10 +632,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68" + String + "16 17 18 19 00";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68" + address + "16 17 18 19 00";
             string text = "发送  读取NB参数命令！";
             sendStr(str, text);
         }
@@ -655,11 +655,11 @@ namespace serialport
                 txt_num.Focus();
                 return;
             }
-            string String = txt_oldAdress.Text.ToString();
+            string oldAddress = txt_oldAdress.Text.ToString();
             Analysis analys = new Analysis();
             // The old meter address is the frame target and is translated with its own code from
             // textBox1. The new address from CollectAddr travels in the data part.
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), textBox1.Text.ToString(), String, comboBox3.Text.ToString());
+            oldAddress = analys.AddressTranslation(comboBox1.Text.ToString(), textBox1.Text.ToString(), oldAddress, comboBox3.Text.ToString());
             string CollectAddrString = CollectAddr.Text.ToString();
             CollectAddrString = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), CollectAddrString, comboBox3.Text.ToString());
             // Integer part of the base reading. The fraction is taken from the text after the dot,
@@ -700,7 +700,7 @@ namespace serialport
                 str0 = "0000000000000000000000";
             }
             
-            string str = "68" + String + "531A0B7400" + CollectAddrString + str1 + str0;
+            string str = "68" + oldAddress + "531A0B7400" + CollectAddrString + str1 + str0;
             string text = "发送  表地址和表底数设置帧成功！";
             sendStr(str, text);
             // Marks that a meter address and base reading setting was sent.
@@ -746,9 +746,8 @@ namespace serialport
             dic2.Add("正式平台", "88");
             dic2.Add("AEP平台", "99");
             dic2.Add("查询", "FF");
-            var addrStr = Addr;
             var s = dic2[cmb_text.Text.ToString()];
-            byte[] buffer = TypeConvert.HexStringToByte(("68 " + addrStr + " 97 96 95 94 93" + s).Replace(" ", ""));
+            byte[] buffer = TypeConvert.HexStringToByte(("68 " + Addr + " 97 96 95 94 93" + s).Replace(" ", ""));
             //计算帧内容字节和
             byte verify = Verify.GetVerifyFramesSum(buffer);
             byte[] buffer1 = new byte[buffer.Length + 1];
@@ -779,10 +778,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68 " + String + " 04 04 A0 17 00 55 ";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68 " + address + " 04 04 A0 17 00 55 ";
             string text = "发送  NB开阀！";
             sendStr(str, text);
         }
@@ -794,10 +793,10 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
-            string str = "68 " + String + " 04 04 A0 17 00 AA";
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
+            string str = "68 " + address + " 04 04 A0 17 00 AA";
             string text = "发送  NB关阀！";
             sendStr(str, text);
         }
@@ -877,9 +876,9 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            String = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
+            address = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
             string str2 = "";
             if (comboBox2.Text == "1")
             {
@@ -893,7 +892,7 @@ namespace serialport
             {
                 str2 = "BB";
             }
-            string str = "68 " + String + " A196959493" + str2;
+            string str = "68 " + address + " A196959493" + str2;
             string text = "发送  设置采样系数命令！";
             sendStr(str, text);
         }
@@ -907,9 +906,9 @@ namespace serialport
                 MessageBox.Show("请先打开串口！", "提示");
                 return;
             }
-            string String = CollectAddr.Text.ToString();
+            string address = CollectAddr.Text.ToString();
             Analysis analys = new Analysis();
-            Addr = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), String, comboBox3.Text.ToString());
+            Addr = analys.AddressTranslation(comboBox1.Text.ToString(), CollectCode.Text.ToString(), address, comboBox3.Text.ToString());
             Dictionary<string, string> dic = new Dictionary<string, string>();
             // The checks run in order: a literal zero, then text that does not convert, then
             // anything above 24.
@@ -971,8 +970,7 @@ namespace serialport
                 }
             }
 
-            var addrStr = Addr;
-            byte[] buffer = TypeConvert.HexStringToByte(("68 " + addrStr + " D7 D6 D5 D4 D3" + str2).Replace(" ", ""));
+            byte[] buffer = TypeConvert.HexStringToByte(("68 " + Addr + " D7 D6 D5 D4 D3" + str2).Replace(" ", ""));
             //计算帧内容字节和
             byte verify = Verify.GetVerifyFramesSum(buffer);
             byte[] buffer1 = new byte[buffer.Length + 1];
