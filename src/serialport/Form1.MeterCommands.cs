@@ -33,8 +33,8 @@ namespace serialport
             {
                 // With layout "12", an address shorter than 12 characters is left-padded to 10
                 // digits and given a "10" prefix. For example, "12345" becomes "100000012345".
-                // Inserting "0000" at position 2 then gives "10000000012345", which is 14 hex
-                // digits or 7 bytes. This local address is not used in this method; the sent frame
+                // Inserting "0000" at position 2 then gives "1000000000012345", which is 16 hex
+                // digits or 8 bytes. This local address is not used in this method; the sent frame
                 // comes entirely from the dialog.
                 if (addr.Length < 12)
                 {
@@ -260,7 +260,7 @@ namespace serialport
                 string fen = a.Substring(14, 2).PadLeft(2, '0');
                 string s = a.Substring(a.Length - 2, 2);
 
-                // For example, "2x25-03-07 09:05:30" becomes "250307090530", six BCD-style bytes
+                // For example, "2025-03-07 09:05:30" becomes "250307090530", six BCD-style bytes
                 // from year to second.
                 a = year + month + day + hour + fen + s;
                 string strAddr = CollectAddr.Text.ToString();

@@ -10,7 +10,7 @@ namespace serialport.Tests
         [Fact]
         public void KermitCrcComesLowByteFirstAndGoesIntoThePackageHighByteFirst()
         {
-            // The fixed upgrade check frame the tool sends carries its CRC (CA63) high byte first.
+            // PackageData puts this CRC into each upgrade package high byte first.
             byte[] crc = new Crc16(Crc16Mode.CcittKermit).ComputeChecksumBytes(Encoding.ASCII.GetBytes("123456789"));
 
             Assert.Equal(new byte[] { 0x89, 0x21 }, crc);
